@@ -539,7 +539,7 @@ Public Class GraphLine
                 ' No grid line at i = 0, because that line would sit on the X axis itself.
                 If i > 0 Then
                     'Координатная сетка.
-                    If GridXMajorOn = True Then  ' по сетке Х 
+                    If GridYMajorOn = True Then  ' по сетке Y 
                         g.DrawLine(New Pen(GridYColor, GridYWeight), DwOY, CSng(-HatchY * factorY - WstarY), CSng(pbwidth * 0.95), CSng(-HatchY * factorY - WstarY))
                     End If
 
@@ -580,7 +580,7 @@ Public Class GraphLine
                 HatchX = AxXMin + tstX * i
                 If i > 0 Then
                     'Координатная сетка.
-                    If GridYMajorOn = True Then
+                    If GridXMajorOn = True Then
                         g.DrawLine(New Pen(GridXColor, GridXWeight), CSng(HatchX * factorX - WStarX), pbhigh - NameHeigth, CSng(HatchX * factorX - WStarX), MinMRx)
                     End If
 

@@ -889,10 +889,10 @@ Public Class GraphLineArr
             HatchY = AxYMin + tstY * i
             '*** Drawing the internal gridline OY
             If i > 0 Then
-                ' Horizontal grid lines are switched by AxXGridMajorOn but take AxYGridColor and
+                ' Horizontal grid lines are switched by AxYGridMajorOn and take AxYGridColor and
                 ' AxYGridWeight. They end at 95% of the width, which equals DataWidth -
                 ' RightInset.
-                If AxXGridMajorOn Then
+                If AxYGridMajorOn Then
                     scG.DrawLine(New Pen(AxYGridColor, AxYGridWeight), LeftInset, _
                                  CSng(-HatchY * multY - deltaY), CSng(DataWidth * 0.95), _
                                  CSng(-HatchY * multY - deltaY))
@@ -938,9 +938,9 @@ Public Class GraphLineArr
             HatchX = AxXMin + tstX * i
             '*** Drawing the internal gridlines OX
             If i > 0 Then
-                ' Vertical grid lines are switched by AxYGridMajorOn but take AxXGridColor and
+                ' Vertical grid lines are switched by AxXGridMajorOn and take AxXGridColor and
                 ' AxXGridWeight.
-                If AxYGridMajorOn Then
+                If AxXGridMajorOn Then
                     scG.DrawLine(New Pen(AxXGridColor, AxXGridWeight), CSng(HatchX * multX - deltaX), _
                                 (DataHeight - BottomInset), CSng(HatchX * multX - deltaX), _
                                 TopInset)

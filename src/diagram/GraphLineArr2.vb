@@ -1085,7 +1085,7 @@ Public Class GraphLineArr2
         While (HatchY + CsAsY <= AxYMax)
             HatchY = AxYMin + CsAsY * NStep
             ' No grid line at NStep 0, since that mark lies on the X axis line itself.
-            If (NStep > 0 AndAlso AxXGridMajorOn = True) Then
+            If (NStep > 0 AndAlso AxYGridMajorOn = True) Then
                 g.DrawLine(New Pen(AxYGridColor, AxYGridWeight), InsetLeft, CSng(-HatchY * ky - ChKv1), _
                     CSng(WidthP * 0.95), CSng(-HatchY * ky - ChKv1))
             End If
@@ -1128,7 +1128,7 @@ Public Class GraphLineArr2
         ' that is not past AxXMax.
         While (HatchX + tstX <= AxXMax)
             HatchX = AxXMin + tstX * NStep
-            If (NStep > 0 AndAlso AxYGridMajorOn = True) Then
+            If (NStep > 0 AndAlso AxXGridMajorOn = True) Then
                 g.DrawLine(New Pen(AxXGridColor, AxXGridWeight), CSng(HatchX * kx - ChKv), _
                             HeightP - InsetBottom, CSng(HatchX * kx - ChKv), InsetTop)
             End If
