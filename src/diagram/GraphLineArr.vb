@@ -723,8 +723,8 @@ Public Class GraphLineArr
         End If
 
         If GrClose Is Nothing Then
-            ReDim GrClose(Y.GetLength(0) - 1)
-            For k As Integer = 0 To Y.GetLength(0) - 1
+            ReDim GrClose(Y.GetLength(1) - 1)
+            For k As Integer = 0 To Y.GetLength(1) - 1
                 GrClose(k) = False
             Next
         End If
@@ -1000,6 +1000,11 @@ Public Class GraphLineArr
                     scG.DrawLine(GraphPen, CSng(X(j) * multX - deltaX), CSng(-Y(j, i) * multY - deltaY), CSng(X(j + 1) * _
                     multX - deltaX), CSng(-Y(j + 1, i) * multY - deltaY))
                 Next
+                'замыкание последней точки с первой
+                If GrClose(i) Then
+                    scG.DrawLine(GraphPen, CSng(X(0) * multX - deltaX), CSng(-Y(0, i) * multY - deltaY), CSng(X(X.GetLength(0) - 1) * _
+                    multX - deltaX), CSng(-Y(X.GetLength(0) - 1, i) * multY - deltaY))
+                End If
             End If
 
             'Draw the point of trending
