@@ -20,15 +20,15 @@ Public Class GraphLainArrSet
     Dim GPW As Integer()
 
 ''' <summary>
-''' The array reference itself is handed in and out. Edits made while the dialog is open change the
-''' caller's array at once, and a cancel does not undo them.
+''' Each setter keeps a copy of the array it is given, so edits made while the dialog is open stay
+''' in the dialog and reach the caller only when it reads them back after "Да".
 ''' </summary>
 Public Property GraphLineColor() As Color()
         Get
             Return GLC
         End Get
         Set(ByVal value As Color())
-            GLC = value
+            GLC = value.Clone
         End Set
     End Property
 
@@ -37,7 +37,7 @@ Public Property GraphLineColor() As Color()
             Return GPC
         End Get
         Set(ByVal value As Color())
-            GPC = value
+            GPC = value.Clone
         End Set
     End Property
     Public Property GraphLineWeight() As Integer()
@@ -45,7 +45,7 @@ Public Property GraphLineColor() As Color()
             Return GLW
         End Get
         Set(ByVal value As Integer())
-            GLW = value
+            GLW = value.Clone
         End Set
     End Property
 
@@ -54,7 +54,7 @@ Public Property GraphLineColor() As Color()
             Return GPW
         End Get
         Set(ByVal value As Integer())
-            GPW = value
+            GPW = value.Clone
         End Set
     End Property
 
@@ -63,7 +63,7 @@ Public Property GraphLineColor() As Color()
             Return GLT
         End Get
         Set(ByVal value As Integer())
-            GLT = value
+            GLT = value.Clone
         End Set
     End Property
     ''' <summary>
