@@ -111,11 +111,7 @@ Module Ui
     ''' Строка (или столбец) с наибольшим числом пикселей цвета c, например ось.
     ''' </summary>
     Function Row(bmp As Bitmap, c As Color) As Integer
-        Dim best = 0
-        For y = 0 To bmp.Height - 1
-            If InRow(bmp, y, c) > InRow(bmp, best, c) Then best = y
-        Next
-        Return best
+        Return Enumerable.Range(0, bmp.Height).OrderByDescending(Function(y) InRow(bmp, y, c)).First()
     End Function
 
     Function InRow(bmp As Bitmap, y As Integer, c As Color) As Integer
@@ -125,11 +121,7 @@ Module Ui
     End Function
 
     Function Col(bmp As Bitmap, c As Color) As Integer
-        Dim best = 0
-        For x = 0 To bmp.Width - 1
-            If InCol(bmp, x, c) > InCol(bmp, best, c) Then best = x
-        Next
-        Return best
+        Return Enumerable.Range(0, bmp.Width).OrderByDescending(Function(x) InCol(bmp, x, c)).First()
     End Function
 
     Function InCol(bmp As Bitmap, x As Integer, c As Color) As Integer
