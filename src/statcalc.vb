@@ -298,11 +298,11 @@ Public Class StatCalc
                 If Arr1(i) >= min + Inter * (J) And Arr1(i) < min + Inter * (J + 1) Then
                     k = k + 1
                     Sum = Sum + Arr1(i)
-                End If
-                ' The half-open rule would leave max out of every interval, so the last interval
-                ' also takes values equal to max. When max equals min, Inter is 0, every half-open
-                ' interval is empty, and all values land in the last row.
-                If J = Ninter - 1 And Arr1(i) = max Then
+                    ' The half-open rule would leave max out of every interval, so the last interval
+                    ' also takes values equal to max, once, even where rounding puts its end above
+                    ' max. When max equals min, Inter is 0, every half-open interval is empty, and
+                    ' all values land in the last row.
+                ElseIf J = Ninter - 1 And Arr1(i) = max Then
                     k = k + 1
                     Sum = Sum + Arr1(i)
                 End If
@@ -355,8 +355,7 @@ Public Class StatCalc
                 If Arr1(i) >= min + Inter * (J) And Arr1(i) < min + Inter * (J + 1) Then
                     k = k + 1
                     Sum = Sum + Arr1(i)
-                End If
-                If J = Ninter - 1 And Arr1(i) = max Then
+                ElseIf J = Ninter - 1 And Arr1(i) = max Then
                     k = k + 1
                     Sum = Sum + Arr1(i)
                 End If
@@ -409,8 +408,7 @@ Public Class StatCalc
                 If Arr1(i) >= min + Inter * (J) And Arr1(i) < min + Inter * (J + 1) Then
                     k = k + 1
                     Sum = Sum + Arr1(i)
-                End If
-                If J = Ninter - 1 And Arr1(i) = max Then
+                ElseIf J = Ninter - 1 And Arr1(i) = max Then
                     k = k + 1
                     Sum = Sum + Arr1(i)
                 End If
@@ -569,11 +567,12 @@ Public Class StatCalc
         SumVz = 0
         SumChast = 0
         For i = 0 To ChastOnInter.Length - 1
-            SumVz = SumVz + ChastOnInter(i) * SredOnInter(i)
+            If ChastOnInter(i) <> 0 Then SumVz = SumVz + ChastOnInter(i) * SredOnInter(i)
             SumChast = SumChast + ChastOnInter(i)
         Next
         ' Each mean is weighted by its frequency, so the result is the overall mean of the grouped
-        ' values. All-zero frequencies give NaN.
+        ' values. An interval of frequency 0 is left out, as its mean may be NaN. All-zero
+        ' frequencies give NaN.
         Return SumVz / SumChast
     End Function
 
@@ -590,12 +589,12 @@ Public Class StatCalc
         Dim i As Integer
         Dim arrres(Ninter - 1, 4) As Double
         ' Column 2 holds interval means and column 0 holds counts. Their product restores each
-        ' interval's sum.
+        ' interval's sum; an empty interval, whose mean is NaN, is left out.
         arrres = CalcArrOnInter(Arr1, max, min, Ninter)
         SumVz = 0
         SumChast = 0
         For i = 0 To Ninter - 1
-            SumVz = SumVz + arrres(i, 2) * arrres(i, 0)
+            If arrres(i, 0) <> 0 Then SumVz = SumVz + arrres(i, 2) * arrres(i, 0)
             SumChast = SumChast + arrres(i, 0)
         Next
         Return SumVz / SumChast

@@ -50,6 +50,9 @@ Public Class StatCalcTests
         Assert.Equal(Enumerable.Range(0, 15).Select(Function(i) r(i \ 5, i Mod 5)), r2.Cast(Of Double))
         Assert.Equal(6.4, StatCalc.SredVz({3, 2, 5}, {2, 5.5, 9.4}), 12)
         Assert.Equal(6.4, StatCalc.SredVz(a, 10, 1, 3), 12)
+        ' Пустой средний интервал (среднее NaN) не портит среднее взвешенное.
+        Assert.Equal(5.5, StatCalc.SredVz({1, 2, 9, 10}, 10, 1, 3), 12)
+        Assert.Equal(5.5, StatCalc.SredVz({2, 0, 2}, {1.5, Double.NaN, 9.5}), 12)
     End Sub
 
     <Fact>
@@ -59,6 +62,11 @@ Public Class StatCalcTests
         Dim r = StatCalc.CalcArrOnInter({-1, 0, 2, 4, 6, 8, 10, 11}, 10, 0, 5)
         Assert.Equal({1.0, 1, 1, 1, 2}, Enumerable.Range(0, 5).Select(Function(j) r(j, 0)))
         Assert.Equal(6 / 8, r(4, 4), 12)
+        ' 0.1 + (0.3 - 0.1) / 3 * 3 чуть больше 0.3, но максимум считается один раз.
+        Dim b As Double() = {0.1, 0.2, 0.3}
+        For Each r In {StatCalc.CalcArrOnInter(b, 0.3, 0.1, 3), StatCalc.CalcArrOnInter(b, 3), StatCalc.CalcArrOnInterI(b, 3)}
+            Assert.Equal({1.0, 1, 1}, Enumerable.Range(0, 3).Select(Function(j) r(j, 0)))
+        Next
     End Sub
 
     Shared Sub Same(expected As Double(), actual As Double(,))
