@@ -67,8 +67,8 @@ Public Property GraphLineColor() As Color()
         End Set
     End Property
     ''' <summary>
-    ''' The combo boxes start on their first item. Every handler that converts text with CInt
-    ''' expects the weight boxes to have been filled with integers by the caller.
+    ''' The combo boxes start on their first item. The caller fills the weight boxes with
+    ''' integers; the arrow handlers reset text that is not a number.
     ''' </summary>
     Public Sub New()
         InitializeComponent()
@@ -134,10 +134,10 @@ Public Property GraphLineColor() As Color()
     End Sub
 
     Private Sub vsbLineWeight_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxXLineWeight.Scroll
-        ' The floor check runs before the step, so a value of 1 can step down to 0. The next
-        ' scroll then shows the message and resets it to 1 without stepping. The other weight
-        ' handlers follow the same pattern.
-        If CInt(tbAxXWeight.Text) < 1 Then
+        ' A value below the floor, or text that is not a number, shows the message and is reset
+        ' to 1 without stepping. The down arrow stops at the floor. The other weight handlers
+        ' follow the same pattern.
+        If Not IsNumeric(tbAxXWeight.Text) OrElse CInt(tbAxXWeight.Text) < 1 Then
             MessageBox.Show("Толщина линии не может быть меньше 1", "ВНИМАНИЕ", MessageBoxButtons.OK)
             tbAxXWeight.Text = "1"
             Exit Sub
@@ -146,7 +146,7 @@ Public Property GraphLineColor() As Color()
         ' and SmallIncrement subtracts 1. For example, "3" with the up arrow becomes "4". The
         ' scroll bar's own Value is never read; the text box holds the number.
         If e.Type = ScrollEventType.SmallDecrement Then tbAxXWeight.Text = CInt(tbAxXWeight.Text) + 1
-        If e.Type = ScrollEventType.SmallIncrement Then tbAxXWeight.Text = CInt(tbAxXWeight.Text) - 1
+        If e.Type = ScrollEventType.SmallIncrement AndAlso CInt(tbAxXWeight.Text) > 1 Then tbAxXWeight.Text = CInt(tbAxXWeight.Text) - 1
     End Sub
 
     ''' <summary>
@@ -168,9 +168,18 @@ Public Property GraphLineColor() As Color()
     ''' <summary>
     ''' The value 1 equals DialogResult.OK. Setting DialogResult on a modal form closes it, so the
     ''' caller sees OK, Yes for apply, or No for cancel. Closing the form from its title bar returns
-    ''' Cancel.
+    ''' Cancel. An enabled number box that holds no number keeps the dialog open instead.
     ''' </summary>
     Private Sub btOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btOK.Click
+        For Each tb As TextBox In {tbAxXMin, tbAxXMax, tbAxXStep, tbAxYMin, tbAxYMax, tbAxYStep, tbAxXWeight, tbAxYWeight,
+                                   tbAxXTickWeight, tbAxYTickWeight, tbAxXTickLenght, tbAxYTickLenght, tbAxXGridLineWeight,
+                                   tbAxYGridLineWeight}
+            If tb.Enabled AndAlso Not IsNumeric(tb.Text) Then
+                MessageBox.Show("Значение должно быть числом", "ВНИМАНИЕ", MessageBoxButtons.OK)
+                tb.Focus()
+                Exit Sub
+            End If
+        Next
         Me.DialogResult = 1
     End Sub
 
@@ -225,13 +234,13 @@ Public Property GraphLineColor() As Color()
     End Sub
 
     Private Sub VScrollBar1_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxYLineWeight.Scroll
-        If CInt(tbAxYWeight.Text) < 1 Then
+        If Not IsNumeric(tbAxYWeight.Text) OrElse CInt(tbAxYWeight.Text) < 1 Then
             MessageBox.Show("Толщина линии не может быть меньше 1", "ВНИМАНИЕ", MessageBoxButtons.OK)
             tbAxYWeight.Text = "1"
             Exit Sub
         End If
         If e.Type = ScrollEventType.SmallDecrement Then tbAxYWeight.Text = CInt(tbAxYWeight.Text) + 1
-        If e.Type = ScrollEventType.SmallIncrement Then tbAxYWeight.Text = CInt(tbAxYWeight.Text) - 1
+        If e.Type = ScrollEventType.SmallIncrement AndAlso CInt(tbAxYWeight.Text) > 1 Then tbAxYWeight.Text = CInt(tbAxYWeight.Text) - 1
     End Sub
 
     Private Sub btBackColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btBackColor.Click
@@ -242,66 +251,66 @@ Public Property GraphLineColor() As Color()
     End Sub
 
     Private Sub vsbAxXTickWeight_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxXTickWeight.Scroll
-        If CInt(tbAxXTickWeight.Text) < 1 Then
+        If Not IsNumeric(tbAxXTickWeight.Text) OrElse CInt(tbAxXTickWeight.Text) < 1 Then
             MessageBox.Show("Толщина линии не может быть меньше 1", "ВНИМАНИЕ", MessageBoxButtons.OK)
             tbAxXTickWeight.Text = "1"
             Exit Sub
         End If
         If e.Type = ScrollEventType.SmallDecrement Then tbAxXTickWeight.Text = CInt(tbAxXTickWeight.Text) + 1
-        If e.Type = ScrollEventType.SmallIncrement Then tbAxXTickWeight.Text = CInt(tbAxXTickWeight.Text) - 1
+        If e.Type = ScrollEventType.SmallIncrement AndAlso CInt(tbAxXTickWeight.Text) > 1 Then tbAxXTickWeight.Text = CInt(tbAxXTickWeight.Text) - 1
     End Sub
 
     Private Sub vsbAxYTickWeight_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxYTickWeight.Scroll
-        If CInt(tbAxYTickWeight.Text) < 1 Then
+        If Not IsNumeric(tbAxYTickWeight.Text) OrElse CInt(tbAxYTickWeight.Text) < 1 Then
             MessageBox.Show("Толщина линии не может быть меньше 1", "ВНИМАНИЕ", MessageBoxButtons.OK)
             tbAxYTickWeight.Text = "1"
             Exit Sub
         End If
         If e.Type = ScrollEventType.SmallDecrement Then tbAxYTickWeight.Text = CInt(tbAxYTickWeight.Text) + 1
-        If e.Type = ScrollEventType.SmallIncrement Then tbAxYTickWeight.Text = CInt(tbAxYTickWeight.Text) - 1
+        If e.Type = ScrollEventType.SmallIncrement AndAlso CInt(tbAxYTickWeight.Text) > 1 Then tbAxYTickWeight.Text = CInt(tbAxYTickWeight.Text) - 1
     End Sub
 
     Private Sub vsbAxXTickLenght_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxXTickLenght.Scroll
         ' Tick lengths have a floor of 2 rather than 1.
-        If CInt(tbAxXTickLenght.Text) < 2 Then
+        If Not IsNumeric(tbAxXTickLenght.Text) OrElse CInt(tbAxXTickLenght.Text) < 2 Then
             MessageBox.Show("Толщина линии не может быть меньше 2", "ВНИМАНИЕ", MessageBoxButtons.OK)
             tbAxXTickLenght.Text = "2"
             Exit Sub
         End If
         If e.Type = ScrollEventType.SmallDecrement Then tbAxXTickLenght.Text = CInt(tbAxXTickLenght.Text) + 1
-        If e.Type = ScrollEventType.SmallIncrement Then tbAxXTickLenght.Text = CInt(tbAxXTickLenght.Text) - 1
+        If e.Type = ScrollEventType.SmallIncrement AndAlso CInt(tbAxXTickLenght.Text) > 2 Then tbAxXTickLenght.Text = CInt(tbAxXTickLenght.Text) - 1
     End Sub
 
     Private Sub vsbAxYTickLenght_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxYTickLenght.Scroll
-        If CInt(tbAxYTickLenght.Text) < 2 Then
+        If Not IsNumeric(tbAxYTickLenght.Text) OrElse CInt(tbAxYTickLenght.Text) < 2 Then
             MessageBox.Show("Толщина линии не может быть меньше 2", "ВНИМАНИЕ", MessageBoxButtons.OK)
             tbAxYTickLenght.Text = "2"
             Exit Sub
         End If
         If e.Type = ScrollEventType.SmallDecrement Then tbAxYTickLenght.Text = CInt(tbAxYTickLenght.Text) + 1
-        If e.Type = ScrollEventType.SmallIncrement Then tbAxYTickLenght.Text = CInt(tbAxYTickLenght.Text) - 1
+        If e.Type = ScrollEventType.SmallIncrement AndAlso CInt(tbAxYTickLenght.Text) > 2 Then tbAxYTickLenght.Text = CInt(tbAxYTickLenght.Text) - 1
     End Sub
 
     Private Sub vsbGraphLineWeight_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbGraphLineWeight.Scroll
-        If CInt(tbGraphWeight.Text) < 1 Then
+        If Not IsNumeric(tbGraphWeight.Text) OrElse CInt(tbGraphWeight.Text) < 1 Then
             MessageBox.Show("Толщина линии не может быть меньше 1", "ВНИМАНИЕ", MessageBoxButtons.OK)
             tbGraphWeight.Text = "1"
             Exit Sub
         End If
         If e.Type = ScrollEventType.SmallDecrement Then tbGraphWeight.Text = CInt(tbGraphWeight.Text) + 1
-        If e.Type = ScrollEventType.SmallIncrement Then tbGraphWeight.Text = CInt(tbGraphWeight.Text) - 1
+        If e.Type = ScrollEventType.SmallIncrement AndAlso CInt(tbGraphWeight.Text) > 1 Then tbGraphWeight.Text = CInt(tbGraphWeight.Text) - 1
 
     End Sub
 
     Private Sub vsbGraphPointWeight_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbGraphPointWeight.Scroll
         ' Point sizes have a floor of 4.
-        If CInt(tbPointWeight.Text) < 4 Then
+        If Not IsNumeric(tbPointWeight.Text) OrElse CInt(tbPointWeight.Text) < 4 Then
             MessageBox.Show("Размер точки не может быть меньше 4", "ВНИМАНИЕ", MessageBoxButtons.OK)
             tbPointWeight.Text = "4"
             Exit Sub
         End If
         If e.Type = ScrollEventType.SmallDecrement Then tbPointWeight.Text = CInt(tbPointWeight.Text) + 1
-        If e.Type = ScrollEventType.SmallIncrement Then tbPointWeight.Text = CInt(tbPointWeight.Text) - 1
+        If e.Type = ScrollEventType.SmallIncrement AndAlso CInt(tbPointWeight.Text) > 4 Then tbPointWeight.Text = CInt(tbPointWeight.Text) - 1
 
     End Sub
 
@@ -362,23 +371,23 @@ Public Property GraphLineColor() As Color()
     End Sub
 
     Private Sub vsbAxXGridLineWeight_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxXGridLineWeight.Scroll
-        If CInt(tbAxXGridLineWeight.Text) < 1 Then
+        If Not IsNumeric(tbAxXGridLineWeight.Text) OrElse CInt(tbAxXGridLineWeight.Text) < 1 Then
             MessageBox.Show("Толщина линии не может быть меньше 1", "ВНИМАНИЕ", MessageBoxButtons.OK)
             tbAxXGridLineWeight.Text = "1"
             Exit Sub
         End If
         If e.Type = ScrollEventType.SmallDecrement Then tbAxXGridLineWeight.Text = CInt(tbAxXGridLineWeight.Text) + 1
-        If e.Type = ScrollEventType.SmallIncrement Then tbAxXGridLineWeight.Text = CInt(tbAxXGridLineWeight.Text) - 1
+        If e.Type = ScrollEventType.SmallIncrement AndAlso CInt(tbAxXGridLineWeight.Text) > 1 Then tbAxXGridLineWeight.Text = CInt(tbAxXGridLineWeight.Text) - 1
     End Sub
 
     Private Sub vsbAxYGridLineWeight_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxYGridLineWeight.Scroll
-        If CInt(tbAxYGridLineWeight.Text) < 1 Then
+        If Not IsNumeric(tbAxYGridLineWeight.Text) OrElse CInt(tbAxYGridLineWeight.Text) < 1 Then
             MessageBox.Show("Толщина линии не может быть меньше 1", "ВНИМАНИЕ", MessageBoxButtons.OK)
             tbAxYGridLineWeight.Text = "1"
             Exit Sub
         End If
         If e.Type = ScrollEventType.SmallDecrement Then tbAxYGridLineWeight.Text = CInt(tbAxYGridLineWeight.Text) + 1
-        If e.Type = ScrollEventType.SmallIncrement Then tbAxYGridLineWeight.Text = CInt(tbAxYGridLineWeight.Text) - 1
+        If e.Type = ScrollEventType.SmallIncrement AndAlso CInt(tbAxYGridLineWeight.Text) > 1 Then tbAxYGridLineWeight.Text = CInt(tbAxYGridLineWeight.Text) - 1
     End Sub
 
     Private Sub btAxXGridLineColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAxXGridLineColor.Click

@@ -120,12 +120,11 @@ Public Class GraphLineSet
     ''' <summary>
     ''' Steps the X axis line thickness in tbAxXWeight by one per arrow click. The scroll bar's own
     ''' Value is never read, and other scroll types such as thumb drags or page clicks change
-    ''' nothing. tbAxXWeight must already hold a whole number, because CInt raises an exception on
-    ''' empty or non-numeric text.
+    ''' nothing. Empty or non-numeric text in tbAxXWeight is reset like a value below the floor.
     ''' </summary>
     Private Sub vsbLineWeight_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxXLineWeight.Scroll
         'Проверяем вводимые значения
-        If (CInt(tbAxXWeight.Text) < 1) Then
+        If (Not IsNumeric(tbAxXWeight.Text) OrElse CInt(tbAxXWeight.Text) < 1) Then
             MessageBox.Show("Толщина линии не может быть меньше 1", "ВНИМАНИЕ", MessageBoxButtons.OK)
             tbAxXWeight.Text = "1"
             ' A value below the floor of 1 is reset and that click's step is dropped. For example,
@@ -140,8 +139,9 @@ Public Class GraphLineSet
             ' conversion.
             tbAxXWeight.Text = CInt(tbAxXWeight.Text) + 1
         End If
-        If e.Type = ScrollEventType.SmallIncrement Then
-            ' The down arrow raises SmallIncrement and lowers the value: 3 becomes 2.
+        If e.Type = ScrollEventType.SmallIncrement AndAlso CInt(tbAxXWeight.Text) > 1 Then
+            ' The down arrow raises SmallIncrement and lowers the value: 3 becomes 2. At the
+            ' floor of 1 it does nothing.
             tbAxXWeight.Text = CInt(tbAxXWeight.Text) - 1
         End If
     End Sub
@@ -166,7 +166,16 @@ Public Class GraphLineSet
 
     Private Sub btOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btOK.Click
         ' Setting DialogResult on a form shown with ShowDialog closes it after this handler
-        ' returns.
+        ' returns. An enabled number box that holds no number keeps the dialog open instead.
+        For Each tb As TextBox In {tbAxXMin, tbAxXMax, tbAxXStep, tbAxYMin, tbAxYMax, tbAxYStep, tbAxXWeight, tbAxYWeight,
+                                   tbAxXTickWeight, tbAxYTickWeight, tbAxXTickLenght, tbAxYTickLenght, tbAxXGridLineWeight,
+                                   tbAxYGridLineWeight, tbGraphWeight, tbPointWeight}
+            If tb.Enabled AndAlso Not IsNumeric(tb.Text) Then
+                MessageBox.Show("Значение должно быть числом", "ВНИМАНИЕ", MessageBoxButtons.OK)
+                tb.Focus()
+                Exit Sub
+            End If
+        Next
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 
@@ -239,7 +248,7 @@ Public Class GraphLineSet
     ''' </summary>
     Private Sub VScrollBar1_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxYLineWeight.Scroll
         'Проверяем вводимые значения
-        If (CInt(tbAxYWeight.Text) < 1) Then
+        If (Not IsNumeric(tbAxYWeight.Text) OrElse CInt(tbAxYWeight.Text) < 1) Then
             MessageBox.Show("Толщина линии не может быть меньше 1", "ВНИМАНИЕ", MessageBoxButtons.OK)
             tbAxYWeight.Text = "1"
             Exit Sub
@@ -249,7 +258,7 @@ Public Class GraphLineSet
         If e.Type = ScrollEventType.SmallDecrement Then
             tbAxYWeight.Text = CInt(tbAxYWeight.Text) + 1
         End If
-        If e.Type = ScrollEventType.SmallIncrement Then
+        If e.Type = ScrollEventType.SmallIncrement AndAlso CInt(tbAxYWeight.Text) > 1 Then
             tbAxYWeight.Text = CInt(tbAxYWeight.Text) - 1
         End If
     End Sub
@@ -271,7 +280,7 @@ Public Class GraphLineSet
     ''' </summary>
     Private Sub vsbAxXTickWeight_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxXTickWeight.Scroll
         'Проверяем вводимые значения
-        If (CInt(tbAxXTickWeight.Text) < 1) Then
+        If (Not IsNumeric(tbAxXTickWeight.Text) OrElse CInt(tbAxXTickWeight.Text) < 1) Then
             MessageBox.Show("Толщина линии не может быть меньше 1", "ВНИМАНИЕ", MessageBoxButtons.OK)
             tbAxXTickWeight.Text = "1"
             Exit Sub
@@ -281,7 +290,7 @@ Public Class GraphLineSet
         If e.Type = ScrollEventType.SmallDecrement Then
             tbAxXTickWeight.Text = CInt(tbAxXTickWeight.Text) + 1
         End If
-        If e.Type = ScrollEventType.SmallIncrement Then
+        If e.Type = ScrollEventType.SmallIncrement AndAlso CInt(tbAxXTickWeight.Text) > 1 Then
             tbAxXTickWeight.Text = CInt(tbAxXTickWeight.Text) - 1
         End If
     End Sub
@@ -291,7 +300,7 @@ Public Class GraphLineSet
     ''' </summary>
     Private Sub vsbAxYTickWeight_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxYTickWeight.Scroll
         'Проверяем вводимые значения
-        If (CInt(tbAxYTickWeight.Text) < 1) Then
+        If (Not IsNumeric(tbAxYTickWeight.Text) OrElse CInt(tbAxYTickWeight.Text) < 1) Then
             MessageBox.Show("Толщина линии не может быть меньше 1", "ВНИМАНИЕ", MessageBoxButtons.OK)
             tbAxYTickWeight.Text = "1"
             Exit Sub
@@ -301,7 +310,7 @@ Public Class GraphLineSet
         If e.Type = ScrollEventType.SmallDecrement Then
             tbAxYTickWeight.Text = CInt(tbAxYTickWeight.Text) + 1
         End If
-        If e.Type = ScrollEventType.SmallIncrement Then
+        If e.Type = ScrollEventType.SmallIncrement AndAlso CInt(tbAxYTickWeight.Text) > 1 Then
             tbAxYTickWeight.Text = CInt(tbAxYTickWeight.Text) - 1
         End If
     End Sub
@@ -311,7 +320,7 @@ Public Class GraphLineSet
     ''' </summary>
     Private Sub vsbAxXTickLenght_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxXTickLenght.Scroll
         'Проверяем вводимые значения
-        If (CInt(tbAxXTickLenght.Text) < 2) Then
+        If (Not IsNumeric(tbAxXTickLenght.Text) OrElse CInt(tbAxXTickLenght.Text) < 2) Then
             MessageBox.Show("Толщина линии не может быть меньше 2", "ВНИМАНИЕ", MessageBoxButtons.OK)
             tbAxXTickLenght.Text = "2"
             Exit Sub
@@ -321,7 +330,7 @@ Public Class GraphLineSet
         If e.Type = ScrollEventType.SmallDecrement Then
             tbAxXTickLenght.Text = CInt(tbAxXTickLenght.Text) + 1
         End If
-        If e.Type = ScrollEventType.SmallIncrement Then
+        If e.Type = ScrollEventType.SmallIncrement AndAlso CInt(tbAxXTickLenght.Text) > 2 Then
             tbAxXTickLenght.Text = CInt(tbAxXTickLenght.Text) - 1
         End If
     End Sub
@@ -331,7 +340,7 @@ Public Class GraphLineSet
     ''' </summary>
     Private Sub vsbAxYTickLenght_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxYTickLenght.Scroll
         'Проверяем вводимые значения
-        If (CInt(tbAxYTickLenght.Text) < 2) Then
+        If (Not IsNumeric(tbAxYTickLenght.Text) OrElse CInt(tbAxYTickLenght.Text) < 2) Then
             MessageBox.Show("Толщина линии не может быть меньше 2", "ВНИМАНИЕ", MessageBoxButtons.OK)
             tbAxYTickLenght.Text = "2"
             Exit Sub
@@ -341,7 +350,7 @@ Public Class GraphLineSet
         If e.Type = ScrollEventType.SmallDecrement Then
             tbAxYTickLenght.Text = CInt(tbAxYTickLenght.Text) + 1
         End If
-        If e.Type = ScrollEventType.SmallIncrement Then
+        If e.Type = ScrollEventType.SmallIncrement AndAlso CInt(tbAxYTickLenght.Text) > 2 Then
             tbAxYTickLenght.Text = CInt(tbAxYTickLenght.Text) - 1
         End If
     End Sub
@@ -351,7 +360,7 @@ Public Class GraphLineSet
     ''' </summary>
     Private Sub vsbGraphLineWeight_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbGraphLineWeight.Scroll
         'Проверяем вводимые значения
-        If (CInt(tbGraphWeight.Text) < 1) Then
+        If (Not IsNumeric(tbGraphWeight.Text) OrElse CInt(tbGraphWeight.Text) < 1) Then
             MessageBox.Show("Толщина линии не может быть меньше 1", "ВНИМАНИЕ", MessageBoxButtons.OK)
             tbGraphWeight.Text = "1"
             Exit Sub
@@ -361,7 +370,7 @@ Public Class GraphLineSet
         If e.Type = ScrollEventType.SmallDecrement Then
             tbGraphWeight.Text = CInt(tbGraphWeight.Text) + 1
         End If
-        If e.Type = ScrollEventType.SmallIncrement Then
+        If e.Type = ScrollEventType.SmallIncrement AndAlso CInt(tbGraphWeight.Text) > 1 Then
             tbGraphWeight.Text = CInt(tbGraphWeight.Text) - 1
         End If
     End Sub
@@ -371,7 +380,7 @@ Public Class GraphLineSet
     ''' </summary>
     Private Sub vsbGraphPointWeight_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbGraphPointWeight.Scroll
         'Проверяем вводимые значения
-        If (CInt(tbPointWeight.Text) < 4) Then
+        If (Not IsNumeric(tbPointWeight.Text) OrElse CInt(tbPointWeight.Text) < 4) Then
             MessageBox.Show("Размер точки не может быть меньше 4", "ВНИМАНИЕ", MessageBoxButtons.OK)
             tbPointWeight.Text = "4"
             Exit Sub
@@ -381,7 +390,7 @@ Public Class GraphLineSet
         If e.Type = ScrollEventType.SmallDecrement Then
             tbPointWeight.Text = CInt(tbPointWeight.Text) + 1
         End If
-        If e.Type = ScrollEventType.SmallIncrement Then
+        If e.Type = ScrollEventType.SmallIncrement AndAlso CInt(tbPointWeight.Text) > 4 Then
             tbPointWeight.Text = CInt(tbPointWeight.Text) - 1
         End If
     End Sub
@@ -480,7 +489,7 @@ Public Class GraphLineSet
     ''' </summary>
     Private Sub vsbAxXGridLineWeight_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxXGridLineWeight.Scroll
         'Проверяем вводимые значения
-        If (CInt(tbAxXGridLineWeight.Text) < 1) Then
+        If (Not IsNumeric(tbAxXGridLineWeight.Text) OrElse CInt(tbAxXGridLineWeight.Text) < 1) Then
             MessageBox.Show("Толщина линии не может быть меньше 1", "ВНИМАНИЕ", MessageBoxButtons.OK)
             tbAxXGridLineWeight.Text = "1"
             Exit Sub
@@ -490,7 +499,7 @@ Public Class GraphLineSet
         If e.Type = ScrollEventType.SmallDecrement Then
             tbAxXGridLineWeight.Text = CInt(tbAxXGridLineWeight.Text) + 1
         End If
-        If e.Type = ScrollEventType.SmallIncrement Then
+        If e.Type = ScrollEventType.SmallIncrement AndAlso CInt(tbAxXGridLineWeight.Text) > 1 Then
             tbAxXGridLineWeight.Text = CInt(tbAxXGridLineWeight.Text) - 1
         End If
     End Sub
@@ -500,7 +509,7 @@ Public Class GraphLineSet
     ''' </summary>
     Private Sub vsbAxYGridLineWeight_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxYGridLineWeight.Scroll
         'Проверяем вводимые значения
-        If (CInt(tbAxYGridLineWeight.Text) < 1) Then
+        If (Not IsNumeric(tbAxYGridLineWeight.Text) OrElse CInt(tbAxYGridLineWeight.Text) < 1) Then
             MessageBox.Show("Толщина линии не может быть меньше 1", "ВНИМАНИЕ", MessageBoxButtons.OK)
             tbAxYGridLineWeight.Text = "1"
             Exit Sub
@@ -510,7 +519,7 @@ Public Class GraphLineSet
         If e.Type = ScrollEventType.SmallDecrement Then
             tbAxYGridLineWeight.Text = CInt(tbAxYGridLineWeight.Text) + 1
         End If
-        If e.Type = ScrollEventType.SmallIncrement Then
+        If e.Type = ScrollEventType.SmallIncrement AndAlso CInt(tbAxYGridLineWeight.Text) > 1 Then
             tbAxYGridLineWeight.Text = CInt(tbAxYGridLineWeight.Text) - 1
         End If
     End Sub

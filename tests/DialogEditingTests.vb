@@ -40,11 +40,17 @@ Public Class DialogEditingTests
                 Assert.Equal(CStr(floor + 3), box.Text)
                 Raise(bar, "OnScroll", New ScrollEventArgs(ScrollEventType.SmallIncrement, 0))
                 Assert.Equal(CStr(floor + 2), box.Text)
-                box.Text = floor - 1
-                Dim message As String = Nothing
-                Answer(Sub(d) message = CloseMessage(d), Sub() Raise(bar, "OnScroll", New ScrollEventArgs(ScrollEventType.SmallIncrement, 0)))
-                Assert.EndsWith("не может быть меньше " & floor, message)
+                ' Стрелка вниз доводит до нижней границы и дальше ничего не меняет.
+                For n = 1 To 3
+                    Raise(bar, "OnScroll", New ScrollEventArgs(ScrollEventType.SmallIncrement, 0))
+                Next
                 Assert.Equal(CStr(floor), box.Text)
+                ' Число ниже границы и пустое поле сбрасываются к ней с сообщением.
+                For Each value In {CStr(floor - 1), ""}
+                    box.Text = value
+                    Assert.EndsWith("не может быть меньше " & floor, MessageOf(Sub() Raise(bar, "OnScroll", New ScrollEventArgs(ScrollEventType.SmallIncrement, 0))))
+                    Assert.Equal(CStr(floor), box.Text)
+                Next
             Next
         Next
     End Sub

@@ -74,6 +74,10 @@ Public Class SeriesSettingsTests
                                Assert.Equal({"График 0", "График 1"}, List(f, "CheckedListBox1").Items.Cast(Of String))
                                EditSeries1(f)
                                List(f, "CheckedListBox2").SetItemChecked(0, False)
+                               ' Не число: "Да" оставляет окно открытым.
+                               Ctl(Of TextBox)(f, "tbAxXWeight").Text = "abc"
+                               Assert.Equal("Значение должно быть числом", MessageOf(Sub() Ctl(Of Button)(f, "btOK").PerformClick()))
+                               Ctl(Of TextBox)(f, "tbAxXWeight").Text = "1"
                            End Sub, "btOK")
         Dim bmp = Paint(pb)
         Assert.Equal(0, Count(bmp, Color.Lime))

@@ -78,6 +78,23 @@ Module Ui
     End Function
 
     ''' <summary>
+    ''' Текст окна сообщения, которое откроет trigger, или Nothing, если окна не было.
+    ''' </summary>
+    Function MessageOf(trigger As Action) As String
+        Dim text As String = Nothing
+        Answer(Sub(f) text = CloseMessage(f), trigger)
+        Return text
+    End Function
+
+    ''' <summary>
+    ''' Рисует график в другом потоке: False, если рисование не кончилось за 10 секунд.
+    ''' </summary>
+    Function Ends(paint As PaintEventHandler, pb As PictureBox) As Boolean
+        Dim bmp As New Bitmap(pb.Width, pb.Height)
+        Return Task.Run(Sub() paint(pb, New PaintEventArgs(Graphics.FromImage(bmp), Rectangle.Empty))).Wait(10000)
+    End Function
+
+    ''' <summary>
     ''' Есть ли цвет c в точке (x, y) или рядом с ней, на 1 пиксель в любую сторону.
     ''' </summary>
     Function Near(bmp As Bitmap, x As Double, y As Double, c As Color) As Boolean
