@@ -25,5 +25,16 @@ Public Class GraphLineArr2Tests
         Dim left = Col(bmp, Color.Black)
         Dim kx = (400 * 0.95 - left) / 100
         Assert.True(Near(bmp, left + 90 * kx, Row(bmp, Color.Black) - 15 * kx, Color.Fuchsia))
+
+        ' Отрицательный ручной шаг не дает отметок; равные Y в авто дают ось 4..6.
+        g.AxisYScaleAsX = False
+        g.AxisYScaleAuto = False
+        g.AxisYStep = -10
+        Assert.True(Ends(AddressOf g.CreateSome, pb))
+        g.AxisYScaleAuto = True
+        g.arrY = {New Double() {5, 5, 5, 5, 5, 5}, New Double() {5, 5, 5}}
+        bmp = Paint(pb)
+        p = At(bmp, 0, 100, 4, 6, 30, 5)
+        Assert.True(Near(bmp, p.X, p.Y, Color.Lime))
     End Sub
 End Class

@@ -64,6 +64,17 @@ Public Class GraphLineArrTests
         bmp = Paint(pb)
         Assert.True(InRow(bmp, Row(bmp, Color.Black), Color.Black) < 50)
         Assert.True(InCol(bmp, Col(bmp, Color.Black), Color.Black) < 50)
+
+        ' Все Y равны: шаг 0 из нулевого размаха не дает отметок, авто дает ось 4..6 с шагом 1.
+        g.AxisXLineOn = True
+        g.AxisYLineOn = True
+        g.arrY = New Double(,) {{5, 5}, {5, 5}, {5, 5}, {5, 5}, {5, 5}, {5, 5}, {5, 5}, {5, 5}, {5, 5}, {5, 5}}
+        g.AxisYStep = 0
+        Assert.True(Ends(AddressOf g.CreateSome, pb))
+        g.AxisYScaleAuto = True
+        bmp = Paint(pb)
+        p = At(bmp, 0, 180, 4, 6, 45, 5)
+        Assert.True(Near(bmp, p.X, p.Y, Color.Lime))
     End Sub
 
     <Fact>

@@ -26,6 +26,12 @@ Public Class GraphLineTests
         Next
         Dim m = Pt(bmp, 20, 28.5)
         Assert.True(Near(bmp, m.X, m.Y, Color.DarkRed))
+
+        ' Равные значения получают ось с шагом 1 от единицы ниже до единицы выше.
+        g.arrY = {5, 5, 5, 5, 5, 5, 5, 5, 5, 5}
+        Assert.Null(MessageOf(Sub() bmp = Paint(pb)))
+        m = At(bmp, 0, 100, 4, 6, 50, 5)
+        Assert.True(Near(bmp, m.X, m.Y, Color.DarkRed))
     End Sub
 
     <Fact>
@@ -37,10 +43,15 @@ Public Class GraphLineTests
                               Assert.Equal("10", Ctl(Of TextBox)(f, "tbAxXStep").Text)
                               Ctl(Of CheckBox)(f, "chkbAxYAutoScale").Checked = False
                               Ctl(Of TextBox)(f, "tbAxYMax").Text = "100"
-                              Ctl(Of TextBox)(f, "tbAxYStep").Text = "20"
                               Ctl(Of Button)(f, "btPointColor").BackColor = Color.Red
                               Ctl(Of CheckBox)(f, "chkbGraphOn").Checked = False
+                              ' Не число: ОК оставляет окно открытым.
+                              Ctl(Of TextBox)(f, "tbAxYStep").Text = "abc"
+                              Assert.Equal("Значение должно быть числом", MessageOf(Sub() Ctl(Of Button)(f, "btOK").PerformClick()))
+                              Ctl(Of TextBox)(f, "tbAxYStep").Text = "0"
                           End Sub, "btOK")
+        ' Шаг 0 не дает отметок, но рисование кончается.
+        Assert.True(Ends(AddressOf g.CreateOne, pb))
         Dim bmp = Paint(pb)
         Dim p = Pt(bmp, 15, 47, 100)
         Assert.True(Near(bmp, p.X, p.Y, Color.Red))

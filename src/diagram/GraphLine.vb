@@ -269,8 +269,8 @@ Public Class GraphLine
                 AxXMax = tstX * Math.Ceiling(MaxX / tstX)
 
             Else
-                ' The text boxes are converted to numbers implicitly. Non-numeric text throws
-                ' here, and the fields after the failing one keep their old values.
+                ' The text boxes are converted to numbers implicitly. The dialog's OK takes only
+                ' numbers in them.
                 tstX = GLS.tbAxXStep.Text
                 AxXMin = GLS.tbAxXMin.Text
                 AxXMax = GLS.tbAxXMax.Text
@@ -345,6 +345,7 @@ Public Class GraphLine
             ' The refresh comes last so that the repaint sees every setting taken from the dialog.
             pb.Refresh()
         End If
+        GLS.Dispose()
 
     End Sub
 
@@ -463,12 +464,13 @@ Public Class GraphLine
                 ' Auto scale: the average spacing between points is rounded up to a power of ten,
                 ' and the bounds are snapped outward to multiples of that step. For example, Y
                 ' from 3 to 47 over 10 points gives stY = 4.4, tstY = 10^ceil(0.64) = 10, and an
-                ' axis of 0..50. This needs MaxY > MinY, because with no spread Log10 gets 0 and
-                ' the step and bounds stop being finite numbers.
+                ' axis of 0..50. With no spread Log10 gets 0 and the step and bounds stop being
+                ' finite numbers, so equal values get an axis of step 1 from one below to one above.
                 stY = DlY / Y.GetLength(0)
                 tstY = 10 ^ (Math.Ceiling(Math.Log10(stY)))
                 AxYMin = tstY * Math.Floor(MinY / tstY)
                 AxYMax = tstY * Math.Ceiling(MaxY / tstY)
+                If DlY = 0 Then tstY = 1 : AxYMin = Math.Floor(MinY) - 1 : AxYMax = AxYMin + 2
 
             End If
 
@@ -477,6 +479,7 @@ Public Class GraphLine
                 tstX = 10 ^ (Math.Ceiling(Math.Log10(stX)))
                 AxXMin = tstX * Math.Floor(MinX / tstX)
                 AxXMax = tstX * Math.Ceiling(MaxX / tstX)
+                If DlX = 0 Then tstX = 1 : AxXMin = Math.Floor(MinX) - 1 : AxXMax = AxXMin + 2
 
             End If
 
@@ -532,8 +535,8 @@ Public Class GraphLine
             HatchY = AxYMin
             ' The test uses the previous HatchY, so the loop still draws the mark equal to AxYMax.
             ' For 0..50 with step 10 it draws 0, 10, ..., 50, which is six marks with the first at
-            ' i = 0.
-            While HatchY + tstY <= AxYMax
+            ' i = 0. A step that is not above 0 draws no marks.
+            While tstY > 0 AndAlso HatchY + tstY <= AxYMax
                 HatchY = AxYMin + tstY * i
 
                 ' No grid line at i = 0, because that line would sit on the X axis itself.
@@ -575,7 +578,7 @@ Public Class GraphLine
             i = 0
             HatchX = AxXMin
 
-            While HatchX + tstX <= AxXMax
+            While tstX > 0 AndAlso HatchX + tstX <= AxXMax
 
                 HatchX = AxXMin + tstX * i
                 If i > 0 Then
@@ -603,7 +606,7 @@ Public Class GraphLine
                 End If
 
                 If LabelXMajorOn Then
-                    g.DrawString(HatchX, AxisXFont, New SolidBrush(FontXColor), HatchX * factorX - WStarX - ASizeX.Width * 0.4, pbhigh - ASizeX.Height)
+                    g.DrawString(HatchX, AxisXFont, New SolidBrush(FontXColor), HatchX * factorX - WStarX - g.MeasureString(HatchX, AxisXFont).Width / 2, pbhigh - ASizeX.Height)
 
                 End If
 

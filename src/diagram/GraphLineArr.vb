@@ -690,10 +690,12 @@ Public Class GraphLineArr
             Randomize()
             For k As Integer = 0 To Y.GetLength(1) - 1
                 ' CType rounds 172*Rnd()+1 to an Integer from 1 to 173, so ArrColor() must return
-                ' at least 174 colours. Any KnownColor can be picked, system colours included, and
-                ' two series may get the same colour. Randomize() seeds from the system timer, so
-                ' colours differ between runs.
-                GrLineColor(k) = SomeRandomColors1(CType(CSng(172 * Rnd() + 1), Integer))
+                ' at least 174 colours. Any KnownColor but a transparent one or the background
+                ' colour can be picked, system colours included, and two series may get the same
+                ' colour. Randomize() seeds from the system timer, so colours differ between runs.
+                Do
+                    GrLineColor(k) = SomeRandomColors1(CType(CSng(172 * Rnd() + 1), Integer))
+                Loop While GrLineColor(k).A = 0 Or GrLineColor(k).ToArgb = BColor.ToArgb
             Next
         End If
         If GrPointColor Is Nothing Then
@@ -761,13 +763,15 @@ Public Class GraphLineArr
             ' The auto step is the data range divided by the point count, rounded up to a power of
             ' ten. Example: Y from 3 to 47 over 10 points gives stY 4.4 and tstY 10, so the axis
             ' runs from 0 to 50. The range is widened outwards to whole steps, so every value lies
-            ' between AxYMin and AxYMax.
+            ' between AxYMin and AxYMax. Equal values, with no range, get an axis of step 1 from
+            ' one below to one above.
             stY = DlY / Y.GetLength(0)
             tstY = 10 ^ (Math.Ceiling(Math.Log10(stY))) 'округление шага
 
             'новые макс и мин значения для оси Y
             AxYMin = tstY * Math.Floor(MinY / tstY) '"толкаем" первую отметку на оси Y
             AxYMax = tstY * Math.Ceiling(MaxY / tstY)
+            If DlY = 0 Then tstY = 1 : AxYMin = Math.Floor(MinY) - 1 : AxYMax = AxYMin + 2
         End If
         If AxXScaleAuto Then
             ' X uses the same rounding, divided by the number of X values. Example: X from 0 to
@@ -777,6 +781,7 @@ Public Class GraphLineArr
 
             AxXMin = tstX * Math.Floor(MinX / tstX) '"push" the first mark to X axis
             AxXMax = tstX * Math.Ceiling(MaxX / tstX) '*** Carry the last mark to X axis
+            If DlX = 0 Then tstX = 1 : AxXMin = Math.Floor(MinX) - 1 : AxXMax = AxXMin + 2
         End If
 
         'if not auto and the step is zero, compute the step
@@ -853,11 +858,11 @@ Public Class GraphLineArr
         ' Maps data to pixels as y = -Y*multY - deltaY. The minus sign makes larger values go up,
         ' because screen y grows downwards. Normally AxYMin lands on the X axis line at DataHeight
         ' - BottomInset and AxYMax on TopInset. When reversed, multY is negative and AxYMin lands
-        ' 5% of the height below the top.
+        ' on TopInset.
         If AxYScaleBack Then
             multY = -(DataHeight - BottomInset - TopInset) _
                         / (AxYMax - AxYMin)
-            deltaY = -AxYMin * multY - DataHeight * 0.05
+            deltaY = -AxYMin * multY - TopInset
         Else
             multY = (DataHeight - BottomInset - TopInset) _
                                     / (AxYMax - AxYMin)
@@ -884,8 +889,8 @@ Public Class GraphLineArr
         ' 0, AxYMax 50 and step 10 the marks are 0, 10, 20, 30, 40 and 50. Each mark is computed
         ' as AxYMin + step * i rather than summed, so rounding does not build up. If the step does
         ' not divide the range, the last mark is the highest one below AxYMax: for 0 to 45 it is
-        ' 40.
-        While HatchY + tstY <= AxYMax
+        ' 40. A step that is not above 0 draws no marks.
+        While tstY > 0 And HatchY + tstY <= AxYMax
             HatchY = AxYMin + tstY * i
             '*** Drawing the internal gridline OY
             If i > 0 Then
@@ -934,7 +939,7 @@ Public Class GraphLineArr
 
         i = 0
         HatchX = AxXMin
-        While (HatchX + tstX <= AxXMax)
+        While (tstX > 0 And HatchX + tstX <= AxXMax)
             HatchX = AxXMin + tstX * i
             '*** Drawing the internal gridlines OX
             If i > 0 Then
@@ -1009,12 +1014,14 @@ Public Class GraphLineArr
 
             'Draw the point of trending
             If GrPointOn(i) Then
+                Dim PointBrush As New SolidBrush(GrPointColor(i))
                 For j As Integer = 0 To X.GetLength(0) - 1
                     ' GrPointWeight is the dot diameter in pixels. Half of it is subtracted from
                     ' both coordinates so the dot is centred on the data point.
-                    scG.FillEllipse(New SolidBrush(GrPointColor(i)), CSng(X(j) * multX - deltaX - GrPointWeight(i) / 2), CSng(-Y(j, i) _
+                    scG.FillEllipse(PointBrush, CSng(X(j) * multX - deltaX - GrPointWeight(i) / 2), CSng(-Y(j, i) _
                                 * multY - deltaY - GrPointWeight(i) / 2), GrPointWeight(i), GrPointWeight(i))
                 Next
+                PointBrush.Dispose()
             End If
         Next
 
@@ -1154,8 +1161,8 @@ Public Class GraphLineArr
                 AxXMin = tstX * Math.Floor(MinX / tstX) '"толкаем" первую отметку на оси X
                 AxXMax = tstX * Math.Ceiling(MaxX / tstX) '*** Донести последнюю точку до конца оси ОХ
             Else
-                ' Implicit text-to-number conversion uses the current culture. Text that is not a
-                ' number raises InvalidCastException before the remaining settings are applied.
+                ' Implicit text-to-number conversion uses the current culture. The dialog's "Да"
+                ' takes only numbers in these boxes.
                 tstX = fr1.tbAxXStep.Text
                 AxXMin = fr1.tbAxXMin.Text
                 AxXMax = fr1.tbAxXMax.Text
@@ -1232,6 +1239,7 @@ Public Class GraphLineArr
             ' Refresh repaints pb at once so the new settings show.
             pb.Refresh()
         End If
+        fr1.Dispose()
 
     End Sub
 

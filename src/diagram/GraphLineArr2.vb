@@ -759,9 +759,9 @@ Public Class GraphLineArr2
 
             AxXScaleAuto = frm.chkbAxXAutoScale.Checked
             If AxXScaleAuto = False Then
-                ' The text boxes convert by implicit conversion; text that is not a number raises
-                ' InvalidCastException here. The bounds are read only in manual mode, since auto
-                ' mode recomputes them on the next paint.
+                ' The text boxes convert by implicit conversion; the dialog's "Да" takes only
+                ' numbers in them. The bounds are read only in manual mode, since auto mode
+                ' recomputes them on the next paint.
                 tstX = frm.tbAxXStep.Text
                 AxXMin = frm.tbAxXMin.Text
                 AxXMax = frm.tbAxXMax.Text
@@ -844,6 +844,7 @@ Public Class GraphLineArr2
             ' Forces a repaint so CreateSome runs with the new settings.
             pb.Refresh()
         End If
+        frm.Dispose()
     End Sub
 
 
@@ -888,8 +889,11 @@ Public Class GraphLineArr2
             ArrColor1 = ArrColor()
             Randomize()
             For IsNewArrGrLine = 0 To Y.GetLength(0) - 1
-                ' CInt rounds, so the index runs from 1 to 173; entry 0 is never picked.
-                GrLineColor(IsNewArrGrLine) = ArrColor1(CInt(172 * Rnd() + 1))
+                ' CInt rounds, so the index runs from 1 to 173; entry 0 is never picked, nor is a
+                ' transparent colour or the background colour.
+                Do
+                    GrLineColor(IsNewArrGrLine) = ArrColor1(CInt(172 * Rnd() + 1))
+                Loop While GrLineColor(IsNewArrGrLine).A = 0 Or GrLineColor(IsNewArrGrLine).ToArgb = BColor.ToArgb
             Next
         End If
         If GrPointColor Is Nothing Then
@@ -953,18 +957,20 @@ Public Class GraphLineArr2
         If AxYScaleAuto Then
             stY = DlY / LN
             ' Rounds the raw step up to a power of ten. With MinY 3, MaxY 47 and LN 10: stY = 4.4,
-            ' Log10 is 0.64, the ceiling is 1, so tstY = 10, and the axis runs from 0 to 50. It
-            ' needs DlY > 0: with all values equal, Log10(0) is negative infinity and tstY comes
-            ' out 0.
+            ' Log10 is 0.64, the ceiling is 1, so tstY = 10, and the axis runs from 0 to 50. With
+            ' all values equal, Log10(0) is negative infinity and tstY comes out 0, so such values
+            ' get an axis of step 1 from one below to one above.
             tstY = 10 ^ Math.Ceiling(Math.Log10(stY))
             AxYMin = tstY * Math.Floor(MinY / tstY)
             AxYMax = tstY * Math.Ceiling(MaxY / tstY)
+            If DlY = 0 Then tstY = 1 : AxYMin = Math.Floor(MinY) - 1 : AxYMax = AxYMin + 2
         End If
         If AxXScaleAuto Then
             stX = DlX / LN
             tstX = 10 ^ Math.Ceiling(Math.Log10(stX))
             AxXMin = tstX * Math.Floor(MinX / tstX)
             AxXMax = tstX * Math.Ceiling(MaxX / tstX)
+            If DlX = 0 Then tstX = 1 : AxXMin = Math.Floor(MinX) - 1 : AxXMax = AxXMin + 2
         End If
         ' With manual scaling, a step of 0 means "derive it from the data", so the user can fix
         ' the bounds and leave the step open. Min and max stay as given.
@@ -1039,9 +1045,9 @@ Public Class GraphLineArr2
                 ky = -kx
             End If
 
-            ' Reversed: ky is negative, so AxYMin is drawn at 5% of the height from the top and
-            ' larger values move down.
-            ChKv1 = -AxYMin * ky - HeightP * 0.05
+            ' Reversed: ky is negative, so AxYMin is drawn at InsetTop and larger values move
+            ' down.
+            ChKv1 = -AxYMin * ky - InsetTop
         Else
 
             If AxYScaleAsX = False Then
@@ -1081,8 +1087,8 @@ Public Class GraphLineArr2
 
         ' The test looks at the previous mark, so the body still reaches AxYMax. Range 0 to 50
         ' with step 10 draws 0, 10, 20, 30, 40 and 50, six marks. Mark 0 is drawn at NStep 0
-        ' because HatchY is recomputed before use.
-        While (HatchY + CsAsY <= AxYMax)
+        ' because HatchY is recomputed before use. A step that is not above 0 draws no marks.
+        While (CsAsY > 0 AndAlso HatchY + CsAsY <= AxYMax)
             HatchY = AxYMin + CsAsY * NStep
             ' No grid line at NStep 0, since that mark lies on the X axis line itself.
             If (NStep > 0 AndAlso AxYGridMajorOn = True) Then
@@ -1126,7 +1132,7 @@ Public Class GraphLineArr2
 
         ' Same stepping as the Y loop: it starts on AxXMin and ends on the last multiple of tstX
         ' that is not past AxXMax.
-        While (HatchX + tstX <= AxXMax)
+        While (tstX > 0 AndAlso HatchX + tstX <= AxXMax)
             HatchX = AxXMin + tstX * NStep
             If (NStep > 0 AndAlso AxXGridMajorOn = True) Then
                 g.DrawLine(New Pen(AxXGridColor, AxXGridWeight), CSng(HatchX * kx - ChKv), _
@@ -1188,13 +1194,15 @@ Public Class GraphLineArr2
             End If
 
             If GrPointOn(LoopCount) = True Then
+                Dim PointBrush As New SolidBrush(GrPointColor(LoopCount))
                 For NStep = 0 To X(LoopCount).GetLength(0) - 1
                     ' Centres a disc of diameter GrPointWeight on the point, hence the shift by
                     ' half the weight on both axes.
-                    g.FillEllipse(New SolidBrush(GrPointColor(LoopCount)), CSng(X(LoopCount)(NStep) * kx - ChKv) _
+                    g.FillEllipse(PointBrush, CSng(X(LoopCount)(NStep) * kx - ChKv) _
                             - CSng(GrPointWeight(LoopCount) / 2), CSng(-Y(LoopCount)(NStep) * ky - ChKv1) - _
                             CSng(GrPointWeight(LoopCount) / 2), GrPointWeight(LoopCount), GrPointWeight(LoopCount))
                 Next
+                PointBrush.Dispose()
             End If
 
         Next
