@@ -171,15 +171,9 @@ Public Property GraphLineColor() As Color()
     ''' Cancel. An enabled number box that holds no number keeps the dialog open instead.
     ''' </summary>
     Private Sub btOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btOK.Click
-        For Each tb As TextBox In {tbAxXMin, tbAxXMax, tbAxXStep, tbAxYMin, tbAxYMax, tbAxYStep, tbAxXWeight, tbAxYWeight,
-                                   tbAxXTickWeight, tbAxYTickWeight, tbAxXTickLenght, tbAxYTickLenght, tbAxXGridLineWeight,
-                                   tbAxYGridLineWeight}
-            If tb.Enabled AndAlso Not IsNumeric(tb.Text) Then
-                MessageBox.Show("Значение должно быть числом", "ВНИМАНИЕ", MessageBoxButtons.OK)
-                tb.Focus()
-                Exit Sub
-            End If
-        Next
+        If Not GraphLineSet.NumbersEntered({tbAxXMin, tbAxXMax, tbAxXStep, tbAxYMin, tbAxYMax, tbAxYStep, tbAxXWeight,
+                                            tbAxYWeight, tbAxXTickWeight, tbAxYTickWeight, tbAxXTickLenght, tbAxYTickLenght,
+                                            tbAxXGridLineWeight, tbAxYGridLineWeight}) Then Exit Sub
         Me.DialogResult = 1
     End Sub
 

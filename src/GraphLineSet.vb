@@ -167,17 +167,26 @@ Public Class GraphLineSet
     Private Sub btOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btOK.Click
         ' Setting DialogResult on a form shown with ShowDialog closes it after this handler
         ' returns. An enabled number box that holds no number keeps the dialog open instead.
-        For Each tb As TextBox In {tbAxXMin, tbAxXMax, tbAxXStep, tbAxYMin, tbAxYMax, tbAxYStep, tbAxXWeight, tbAxYWeight,
-                                   tbAxXTickWeight, tbAxYTickWeight, tbAxXTickLenght, tbAxYTickLenght, tbAxXGridLineWeight,
-                                   tbAxYGridLineWeight, tbGraphWeight, tbPointWeight}
+        If Not NumbersEntered({tbAxXMin, tbAxXMax, tbAxXStep, tbAxYMin, tbAxYMax, tbAxYStep, tbAxXWeight, tbAxYWeight,
+                               tbAxXTickWeight, tbAxYTickWeight, tbAxXTickLenght, tbAxYTickLenght, tbAxXGridLineWeight,
+                               tbAxYGridLineWeight, tbGraphWeight, tbPointWeight}) Then Exit Sub
+        Me.DialogResult = Windows.Forms.DialogResult.OK
+    End Sub
+
+    ''' <summary>
+    ''' False, with a message and the focus on the box, when an enabled box holds no number. Both
+    ''' settings dialogs check their number boxes with it before OK.
+    ''' </summary>
+    Friend Shared Function NumbersEntered(ByVal boxes As TextBox()) As Boolean
+        For Each tb As TextBox In boxes
             If tb.Enabled AndAlso Not IsNumeric(tb.Text) Then
                 MessageBox.Show("Значение должно быть числом", "ВНИМАНИЕ", MessageBoxButtons.OK)
                 tb.Focus()
-                Exit Sub
+                Return False
             End If
         Next
-        Me.DialogResult = Windows.Forms.DialogResult.OK
-    End Sub
+        Return True
+    End Function
 
     Private Sub btApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Me.DialogResult = Windows.Forms.DialogResult.None
