@@ -117,11 +117,7 @@ Module Ui
     End Function
 
     Function Count(bmp As Bitmap, c As Color) As Integer
-        For x = 0 To bmp.Width - 1
-            For y = 0 To bmp.Height - 1
-                If bmp.GetPixel(x, y).ToArgb = c.ToArgb Then Count += 1
-            Next
-        Next
+        Return Enumerable.Range(0, bmp.Height).Sum(Function(y) InRow(bmp, y, c))
     End Function
 
     ''' <summary>
