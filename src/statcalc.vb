@@ -5,12 +5,11 @@ Public Class StatCalc
     ''' <param name="Arr1">исходный массив</param>
     Public Shared Function SredArif(ByVal Arr1() As Double) As Double
         Dim Summ As Double
-        Dim i, K As Integer
+        Dim i As Integer
         Summ = 0
         For i = 0 To Arr1.Length - 1
             Summ = Summ + Arr1(i)
         Next i
-        K = Arr1.GetLength(0)
         ' An empty array gives 0 / 0, which is NaN rather than an exception.
         Return Summ / (Arr1.GetLength(0))
     End Function
@@ -23,12 +22,11 @@ Public Class StatCalc
     ''' <remarks>Одномерный массив</remarks>
     Public Shared Function Summa(ByVal Arr1() As Double) As Double
         Dim S As Double
-        Dim i, K As Integer
+        Dim i As Integer
         S = 0
         For i = 0 To Arr1.Length - 1
             S = S + Arr1(i)
         Next i
-        K = Arr1.GetLength(0)
         Return S
     End Function
 
@@ -587,7 +585,7 @@ Public Class StatCalc
     Public Shared Function SredVz(ByVal Arr1() As Double, ByVal max As Double, ByVal min As Double, ByVal Ninter As Integer) As Double
         Dim SumVz, SumChast As Double
         Dim i As Integer
-        Dim arrres(Ninter - 1, 4) As Double
+        Dim arrres(,) As Double
         ' Column 2 holds interval means and column 0 holds counts. Their product restores each
         ' interval's sum; an empty interval, whose mean is NaN, is left out.
         arrres = CalcArrOnInter(Arr1, max, min, Ninter)
@@ -610,11 +608,10 @@ Public Class StatCalc
     ''' создания матрицы ковариации</remarks>
     Public Shared Function cov(ByVal Arr1() As Double, ByVal Arr2() As Double) As Double
 
-        Dim N, K, i As Integer
+        Dim N, i As Integer
         Dim covariation As Double
 
         N = Arr1.Length
-        K = Arr2.Length
 
         covariation = 0
 
