@@ -445,8 +445,8 @@ Public Class GraphLine
             Dim pbhigh, i, pbwidth As Integer
             Dim factorY, factorX As Double
             Dim WStarX, WstarY As Double
-            Dim ASizeymin, ASizeymax, ASizeX, ASizeXmin As SizeF
-            Dim IndentOY, DwOY, NameHeigth, MinMRx As Single
+            Dim ASizeymin, ASizeymax, ASizeX, ASizeGrName As SizeF
+            Dim IndentRight, IndentLeft, IndentBottom, IndentTop As Single
             'Проверка/расчет оси координат.
             pbhigh = pb.Height  'Сохраняем высоту PictureBox в локальную переменную.
             pbwidth = pb.Width
@@ -491,43 +491,43 @@ Public Class GraphLine
             ' labels drawn at x = 0 end where the tick begins. Without labels the margin falls
             ' back to 5% of the width.
             If LabelYMajorOn = True Then   'Смещение координатной оси, отступ слева для оси 
-                DwOY = Math.Max(ASizeymax.Width, ASizeymin.Width) + TiсkMajorYLenght
-            Else : DwOY = pbwidth * 0.05
+                IndentLeft = Math.Max(ASizeymax.Width, ASizeymin.Width) + TiсkMajorYLenght
+            Else : IndentLeft = pbwidth * 0.05
             End If
-            IndentOY = pbwidth * 0.05
+            IndentRight = pbwidth * 0.05
 
             ASizeX = g.MeasureString(AxYMin, AxisXFont)
             If LabelXMajorOn = True Then  'Смещение координатной оси+(Шаг-1), отступ снизу для оси
-                NameHeigth = ASizeX.Height + TiсkMajorXLenght
-            Else : NameHeigth = pbhigh * 0.05
+                IndentBottom = ASizeX.Height + TiсkMajorXLenght
+            Else : IndentBottom = pbhigh * 0.05
             End If
 
-            ASizeXmin = g.MeasureString(GraphName, GraphNameFont)
+            ASizeGrName = g.MeasureString(GraphName, GraphNameFont)
             ' The top margin leaves room for the title height plus one pixel, or 5% of the height
             ' when there is no title.
             If GraphName <> "" Then  'Смещение координатной оси, отступ сверху для оси при наличии и отсутствии надписи на оси
-                MinMRx = ASizeXmin.Height + 1
-            Else : MinMRx = pbhigh * 0.05
+                IndentTop = ASizeGrName.Height + 1
+            Else : IndentTop = pbhigh * 0.05
             End If
 
             'Определяем смасштабируем координатную сетку с учетом введенных максимальных и минимальных значений.
-            factorX = (pbwidth - DwOY - IndentOY) / (AxXMax - AxXMin)
+            factorX = (pbwidth - IndentLeft - IndentRight) / (AxXMax - AxXMin)
             ' Pixels per data unit: the space left after the margins divided by the axis span. The
             ' manual min and max from the settings dialog must differ, or this divides by zero.
-            factorY = (pbhigh - NameHeigth - MinMRx) / (AxYMax - AxYMin)
+            factorY = (pbhigh - IndentBottom - IndentTop) / (AxYMax - AxYMin)
             'Параллельный перенос начала координат на величину начала координатных осей.(Wstar и Wy)
-            WStarX = AxXMin * factorX - DwOY  ' на сколько в лево ехать 
-            ' Screen position is X*factorX - WStarX = DwOY + (X - AxXMin)*factorX, and -Y*factorY
-            ' - WstarY = (pbhigh - NameHeigth) - (Y - AxYMin)*factorY. Y is negated because GDI+ y
-            ' grows downward, so AxYMin lands on the X axis and AxYMax at the top margin MinMRx.
-            ' For example, with pbwidth 400, DwOY 30, IndentOY 20 and an axis of 0..50, factorX is
-            ' 350/50 = 7 and X = 10 is drawn at 30 + 70 = 100 px.
-            WstarY = -AxYMin * factorY - (pbhigh - NameHeigth)  ' на сколько верх ехать
+            WStarX = AxXMin * factorX - IndentLeft  ' на сколько в лево ехать 
+            ' Screen position is X*factorX - WStarX = IndentLeft + (X - AxXMin)*factorX, and
+            ' -Y*factorY - WstarY = (pbhigh - IndentBottom) - (Y - AxYMin)*factorY. Y is negated
+            ' because GDI+ y grows downward, so AxYMin lands on the X axis and AxYMax at the top
+            ' margin IndentTop. For example, with pbwidth 400, IndentLeft 30, IndentRight 20 and an
+            ' axis of 0..50, factorX is 350/50 = 7 and X = 10 is drawn at 30 + 70 = 100 px.
+            WstarY = -AxYMin * factorY - (pbhigh - IndentBottom)  ' на сколько верх ехать
 
             'Ось Х
-            g.DrawLine(New Pen(AxisXColor, AxisXWeight), DwOY, pbhigh - NameHeigth, pbwidth - IndentOY, pbhigh - NameHeigth)
+            g.DrawLine(New Pen(AxisXColor, AxisXWeight), IndentLeft, pbhigh - IndentBottom, pbwidth - IndentRight, pbhigh - IndentBottom)
             'Ось У
-            g.DrawLine(New Pen(AxisYColor, AxisYWeight), DwOY, pbhigh - NameHeigth, DwOY, MinMRx)
+            g.DrawLine(New Pen(AxisYColor, AxisYWeight), IndentLeft, pbhigh - IndentBottom, IndentLeft, IndentTop)
             'Основные засечки и подпись на осях. 
 
             'Оси красим, затем засечки примерно на точке вставляем
@@ -543,7 +543,7 @@ Public Class GraphLine
                 If i > 0 Then
                     'Координатная сетка.
                     If GridYMajorOn = True Then  ' по сетке Y 
-                        g.DrawLine(New Pen(GridYColor, GridYWeight), DwOY, CSng(-HatchY * factorY - WstarY), CSng(pbwidth * 0.95), CSng(-HatchY * factorY - WstarY))
+                        g.DrawLine(New Pen(GridYColor, GridYWeight), IndentLeft, CSng(-HatchY * factorY - WstarY), pbwidth - IndentRight, CSng(-HatchY * factorY - WstarY))
                     End If
 
                 End If
@@ -552,15 +552,15 @@ Public Class GraphLine
                     ' across the axis, and 2 draws it inside the plot. The X ticks use the same
                     ' codes, with 0 meaning below the axis.
                     If TiсkYPlace = 0 Then
-                        g.DrawLine(New Pen(TiсkMajorYColor, TiсkMajorYWeight), DwOY - TiсkMajorYLenght, CSng(-HatchY * factorY - WstarY), DwOY, CSng(-HatchY * factorY - WstarY))
+                        g.DrawLine(New Pen(TiсkMajorYColor, TiсkMajorYWeight), IndentLeft - TiсkMajorYLenght, CSng(-HatchY * factorY - WstarY), IndentLeft, CSng(-HatchY * factorY - WstarY))
                     End If
 
                     If TiсkYPlace = 1 Then
-                        g.DrawLine(New Pen(TiсkMajorYColor, TiсkMajorYWeight), CSng(DwOY - TiсkMajorYLenght / 2), CSng(-HatchY * factorY - WstarY), CSng(DwOY + TiсkMajorYLenght / 2), CSng(-HatchY * factorY - WstarY))
+                        g.DrawLine(New Pen(TiсkMajorYColor, TiсkMajorYWeight), CSng(IndentLeft - TiсkMajorYLenght / 2), CSng(-HatchY * factorY - WstarY), CSng(IndentLeft + TiсkMajorYLenght / 2), CSng(-HatchY * factorY - WstarY))
                     End If
 
                     If TiсkYPlace = 2 Then
-                        g.DrawLine(New Pen(TiсkMajorYColor, TiсkMajorYWeight), DwOY + TiсkMajorYLenght, CSng(-HatchY * factorY - WstarY), DwOY, CSng(-HatchY * factorY - WstarY))
+                        g.DrawLine(New Pen(TiсkMajorYColor, TiсkMajorYWeight), IndentLeft + TiсkMajorYLenght, CSng(-HatchY * factorY - WstarY), IndentLeft, CSng(-HatchY * factorY - WstarY))
                     End If
 
                 End If
@@ -568,7 +568,7 @@ Public Class GraphLine
                 If LabelYMajorOn = True Then
                     ' Labels are centred vertically on their tick using half the height of the max
                     ' label.
-                    g.DrawString(HatchY, AxisYFont, New SolidBrush(FontYColor), pbwidth * 0.0, -HatchY * factorY - WstarY - ASizeymax.Height / 2)
+                    g.DrawString(HatchY, AxisYFont, New SolidBrush(FontYColor), 0, -HatchY * factorY - WstarY - ASizeymax.Height / 2)
 
                 End If
                 i += 1
@@ -584,7 +584,7 @@ Public Class GraphLine
                 If i > 0 Then
                     'Координатная сетка.
                     If GridXMajorOn = True Then
-                        g.DrawLine(New Pen(GridXColor, GridXWeight), CSng(HatchX * factorX - WStarX), pbhigh - NameHeigth, CSng(HatchX * factorX - WStarX), MinMRx)
+                        g.DrawLine(New Pen(GridXColor, GridXWeight), CSng(HatchX * factorX - WStarX), pbhigh - IndentBottom, CSng(HatchX * factorX - WStarX), IndentTop)
                     End If
 
                 End If
@@ -592,15 +592,15 @@ Public Class GraphLine
                 If AutoTiсkXMajor = True Then
 
                     If TiсkXPlace = 0 Then
-                        g.DrawLine(New Pen(TiсkMajorXColor, TiсkMajorXWeight), CSng(HatchX * factorX - WStarX), pbhigh - NameHeigth + TiсkMajorXLenght, CSng(HatchX * factorX - WStarX), pbhigh - NameHeigth)
+                        g.DrawLine(New Pen(TiсkMajorXColor, TiсkMajorXWeight), CSng(HatchX * factorX - WStarX), pbhigh - IndentBottom + TiсkMajorXLenght, CSng(HatchX * factorX - WStarX), pbhigh - IndentBottom)
                     End If
 
                     If TiсkXPlace = 1 Then
-                        g.DrawLine(New Pen(TiсkMajorXColor, TiсkMajorXWeight), CSng(HatchX * factorX - WStarX), CSng(pbhigh - NameHeigth + TiсkMajorXLenght / 2), CSng(HatchX * factorX - WStarX), CSng(pbhigh - NameHeigth - TiсkMajorXLenght / 2))
+                        g.DrawLine(New Pen(TiсkMajorXColor, TiсkMajorXWeight), CSng(HatchX * factorX - WStarX), CSng(pbhigh - IndentBottom + TiсkMajorXLenght / 2), CSng(HatchX * factorX - WStarX), CSng(pbhigh - IndentBottom - TiсkMajorXLenght / 2))
                     End If
 
                     If TiсkXPlace = 2 Then
-                        g.DrawLine(New Pen(TiсkMajorXColor, TiсkMajorXWeight), CSng(HatchX * factorX - WStarX), pbhigh - NameHeigth - TiсkMajorXLenght, CSng(HatchX * factorX - WStarX), pbhigh - NameHeigth)
+                        g.DrawLine(New Pen(TiсkMajorXColor, TiсkMajorXWeight), CSng(HatchX * factorX - WStarX), pbhigh - IndentBottom - TiсkMajorXLenght, CSng(HatchX * factorX - WStarX), pbhigh - IndentBottom)
 
                     End If
                 End If
@@ -637,26 +637,25 @@ Public Class GraphLine
 
             'название Графика
             If GraphName <> "" Then
-                ' The title is centred horizontally in the top band reserved by MinMRx.
-                g.DrawString(GraphName, GraphNameFont, New SolidBrush(GraphNameColor), pbwidth / 2 - ASizeXmin.Width / 2, 0)
+                ' The title is centred horizontally in the top band reserved by IndentTop.
+                g.DrawString(GraphName, GraphNameFont, New SolidBrush(GraphNameColor), pbwidth / 2 - ASizeGrName.Width / 2, 0)
 
             End If
 
             'название оси Х
 
             If AxXName <> "" Then
-                Dim AS0 As SizeF = g.MeasureString(AxXName, AxXNameFont)
+                Dim ASizeAxXName As SizeF = g.MeasureString(AxXName, AxXNameFont)
                 ' The X axis name is right-aligned at 95% of the width and sits just above the X
                 ' axis.
-                g.DrawString(AxXName, AxXNameFont, New SolidBrush(AxisXNameColor), pbwidth * 0.95 - AS0.Width, pbhigh - NameHeigth - AS0.Height)
+                g.DrawString(AxXName, AxXNameFont, New SolidBrush(AxisXNameColor), pbwidth - IndentRight - ASizeAxXName.Width, pbhigh - IndentBottom - ASizeAxXName.Height)
 
             End If
             'название оси у
             If AxYName <> "" Then
-                Dim AS00 As SizeF = g.MeasureString(AxYName, AxYNameFont)
                 ' The Y axis name is drawn at the top-left corner of the plot area, next to the
                 ' top of the Y axis.
-                g.DrawString(AxYName, AxYNameFont, New SolidBrush(AxisYNameColor), DwOY, MinMRx)
+                g.DrawString(AxYName, AxYNameFont, New SolidBrush(AxisYNameColor), IndentLeft, IndentTop)
 
             End If
 
