@@ -158,7 +158,6 @@ Public Class GraphLineArr
         End Get
         Set(ByVal value As Double())
             X = value
-            ArrColor()
         End Set
     End Property    'заполнение массивов X(i) и Y(i)
     Public Property arrY() As Double(,)
@@ -669,7 +668,7 @@ Public Class GraphLineArr
             ' per series.
             ReDim GrLineType(Y.GetLength(1) - 1)
             For k As Integer = 0 To Y.GetLength(1) - 1
-                GrLineType(k) = GraphLineArr.LineType.Solid
+                GrLineType(k) = LineType.Solid
             Next
         End If
         If GrLineWeight Is Nothing Then
@@ -689,12 +688,12 @@ Public Class GraphLineArr
             Dim SomeRandomColors1 = ArrColor()
             Randomize()
             For k As Integer = 0 To Y.GetLength(1) - 1
-                ' CType rounds 172*Rnd()+1 to an Integer from 1 to 173, so ArrColor() must return
+                ' CInt rounds 172*Rnd()+1 to an Integer from 1 to 173, so ArrColor() must return
                 ' at least 174 colours. Any KnownColor but a transparent one or the background
                 ' colour can be picked, system colours included, and two series may get the same
                 ' colour. Randomize() seeds from the system timer, so colours differ between runs.
                 Do
-                    GrLineColor(k) = SomeRandomColors1(CType(CSng(172 * Rnd() + 1), Integer))
+                    GrLineColor(k) = SomeRandomColors1(CInt(172 * Rnd() + 1))
                 Loop While GrLineColor(k).A = 0 Or GrLineColor(k).ToArgb = BColor.ToArgb
             Next
         End If
@@ -709,16 +708,12 @@ Public Class GraphLineArr
 
         If GrLineOn Is Nothing Then
             ReDim GrLineOn(Y.GetLength(1) - 1)
-            Dim SomeRandomColors2 = ArrColor()
-            Randomize()
             For j As Integer = 0 To Y.GetLength(1) - 1
                 GrLineOn(j) = True
             Next
         End If
         If GrPointOn Is Nothing Then
             ReDim GrPointOn(Y.GetLength(1) - 1)
-            Dim SomeRandomColors2 = ArrColor()
-            Randomize()
             For j As Integer = 0 To Y.GetLength(1) - 1
                 GrPointOn(j) = True
             Next
@@ -800,7 +795,7 @@ Public Class GraphLineArr
         Dim stringSizeMin As SizeF = scG.MeasureString(AxYMin, AxYFont)   'dimensions Min YAxis 
 
         'задаем отступы окна под надписи
-        Dim radio As SizeF
+        Dim stringSizeLabelX As SizeF
 
         Dim LeftInset As Single     'отступ от левого края окна
         Dim RightInset As Single     'отступ от правого
@@ -826,9 +821,9 @@ Public Class GraphLineArr
         RightInset = DataWidth * 0.05
         ' Only the height matters here. One line of AxXFont text is reserved under the X axis for
         ' the labels, plus the tick length.
-        radio = scG.MeasureString(AxYMin, AxXFont)    'габариты строки надписи шрифтом оси X
+        stringSizeLabelX = scG.MeasureString(AxYMin, AxXFont)    'габариты строки надписи шрифтом оси X
         If AxXLabelMajorOn Then
-            BottomInset = radio.Height + AxXTiсkMajorLenght
+            BottomInset = stringSizeLabelX.Height + AxXTiсkMajorLenght
         Else
             BottomInset = DataHeight * 0.05
         End If
@@ -849,7 +844,7 @@ Public Class GraphLineArr
         If AxXScaleBack Then
             multX = -(DataWidth - LeftInset - RightInset) _
                     / (AxXMax - AxXMin)
-            deltaX = AxXMin * multX - DataWidth * (1 - 0.05)
+            deltaX = AxXMin * multX - (DataWidth - RightInset)
         Else
             multX = (DataWidth - LeftInset - RightInset) _
                                 / (AxXMax - AxXMin)
@@ -895,11 +890,10 @@ Public Class GraphLineArr
             '*** Drawing the internal gridline OY
             If i > 0 Then
                 ' Horizontal grid lines are switched by AxYGridMajorOn and take AxYGridColor and
-                ' AxYGridWeight. They end at 95% of the width, which equals DataWidth -
-                ' RightInset.
+                ' AxYGridWeight. They end with the X axis, at DataWidth - RightInset.
                 If AxYGridMajorOn Then
                     scG.DrawLine(New Pen(AxYGridColor, AxYGridWeight), LeftInset, _
-                                 CSng(-HatchY * multY - deltaY), CSng(DataWidth * 0.95), _
+                                 CSng(-HatchY * multY - deltaY), DataWidth - RightInset, _
                                  CSng(-HatchY * multY - deltaY))
                 End If
             End If
@@ -930,7 +924,7 @@ Public Class GraphLineArr
             If AxYLabelMajorOn Then
                 ' Y labels start at the left edge of the PictureBox. They are centred vertically
                 ' on their mark using the height of the AxYMax label.
-                scG.DrawString(HatchY, AxYFont, New SolidBrush(FontYColor), DataWidth * 0, _
+                scG.DrawString(HatchY, AxYFont, New SolidBrush(FontYColor), 0, _
                             (-HatchY * multY - deltaY) - stringSizeMax.Height / 2)
             End If
 
@@ -981,7 +975,7 @@ Public Class GraphLineArr
                 ' X labels are centred under their mark and sit at the bottom edge, inside the
                 ' band reserved by BottomInset.
                 scG.DrawString(HatchX, AxXFont, New SolidBrush(FontXColor), HatchX * multX - deltaX - charSize.Width / 2, _
-                            DataHeight - radio.Height)
+                            DataHeight - stringSizeLabelX.Height)
             End If
 
             i = i + 1 '*** Increment the loop counter
@@ -1034,7 +1028,7 @@ Public Class GraphLineArr
             Dim stringSizeOx As SizeF = scG.MeasureString(AxXName, AxXNameFont)   'dimensions of the string label of the OX
             ' The X axis name is right-aligned at 95% of the width and sits just above the X axis
             ' line.
-            scG.DrawString(AxXName, AxXNameFont, New SolidBrush(AxXNameColor), DataWidth * (1 - 0.05) - _
+            scG.DrawString(AxXName, AxXNameFont, New SolidBrush(AxXNameColor), DataWidth - RightInset - _
                stringSizeOx.Width, (DataHeight - BottomInset) - stringSizeOx.Height)    'label of the OX above the axis
         End If
         If AxYName <> "" Then
@@ -1052,7 +1046,7 @@ Public Class GraphLineArr
         ' takes. The menu is not assigned to pb, so it only appears through this handler, and
         ' MenuOff suppresses it.
         If e.Button = Windows.Forms.MouseButtons.Right And MnOff = False Then
-            cm.Show(New Point(Cursor.Position.X, Cursor.Position.Y))
+            cm.Show(Cursor.Position)
         End If
 
     End Sub
@@ -1073,8 +1067,6 @@ Public Class GraphLineArr
             fr1.CheckedListBox1.SetItemChecked(i, GrLineOn(i))
             fr1.CheckedListBox2.SetItemChecked(i, GrPointOn(i))
         Next
-        fr1.CheckedListBox1.GetSelected(0)
-        fr1.CheckedListBox2.GetSelected(0)
         ' The single-value fields start with series 0, matching the item selected below.
         fr1.tbGraphWeight.Text = GraphLineWeight(0)
         fr1.tbPointWeight.Text = GraphPointWeight(0)
@@ -1110,7 +1102,7 @@ Public Class GraphLineArr
         fr1.btAxYColor.BackColor = AxYColor
         fr1.AxisYFont = AxYFont
         fr1.chkbAxYTextMajor.Checked = AxYTiсkMajorOn
-        fr1.btAxYFontColor.BackColor = (FontYColor)
+        fr1.btAxYFontColor.BackColor = FontYColor
         fr1.btBackColor.BackColor = BColor
 
         fr1.chkbAxXTickMajor.Checked = AxXTiсkMajorOn
