@@ -858,72 +858,68 @@ Public Class GraphLineArr2
 
         Dim HeightP, WidthP, LN As Integer, kx, ky As Double, InsetTop, InsetBottom, InsetLeft,
         InsetRight As Single,
-        stYMinSt, stYMaxSt, StInXP, StHatchX As SizeF, ChKv, ChKv1 As Double,
-        ArrColor1() As Color, ArrColor2() As Color,
-        ArrColor3() As Color, LoopCount As Integer, LoopCount1 As Integer, NStep As Integer, StPrnt, LNameSize_X,
-        LNameSize_Y As SizeF, TxtPen As Pen, CsAsY As Double
+        stYMinSt, stYMaxSt, StLabelX, StHatchX As SizeF, deltaX, deltaY As Double,
+        ArrColor1() As Color,
+        LoopCount As Integer, LoopCount1 As Integer, NStep As Integer, StGraphName, LNameSize_X,
+        LNameSize_Y As SizeF, GraphPen As Pen, CsAsY As Double
         ' Per-series defaults are built only while an array is Nothing, sized from the Y series
         ' count of this paint. They must exist before the drawing loop, which indexes every array
         ' by series number. Arrays set through the properties are used as given and must hold one
         ' entry per Y series.
         If GrLineType Is Nothing Then
             ReDim GrLineType(Y.GetLength(0) - 1)
-            For IsNewArrGrLineType = 0 To Y.GetLength(0) - 1
-                GrLineType(IsNewArrGrLineType) = LineType.Solid
+            For k = 0 To Y.GetLength(0) - 1
+                GrLineType(k) = LineType.Solid
             Next
         End If
         If GrLineWeight Is Nothing Then
             ReDim GrLineWeight(Y.GetLength(0) - 1)
-            For IsNewArrGrLineWeight = 0 To Y.GetLength(0) - 1
-                GrLineWeight(IsNewArrGrLineWeight) = 2
+            For k = 0 To Y.GetLength(0) - 1
+                GrLineWeight(k) = 2
             Next
         End If
         If GrPointWeight Is Nothing Then
             ReDim GrPointWeight(Y.GetLength(0) - 1)
-            For IsNewArrGrPointWeight = 0 To Y.GetLength(0) - 1
-                GrPointWeight(IsNewArrGrPointWeight) = 6
+            For k = 0 To Y.GetLength(0) - 1
+                GrPointWeight(k) = 6
             Next
         End If
         If GrLineColor Is Nothing Then
             ReDim GrLineColor(Y.GetLength(0) - 1)
             ArrColor1 = ArrColor()
             Randomize()
-            For IsNewArrGrLine = 0 To Y.GetLength(0) - 1
+            For k = 0 To Y.GetLength(0) - 1
                 ' CInt rounds, so the index runs from 1 to 173; entry 0 is never picked, nor is a
                 ' transparent colour or the background colour.
                 Do
-                    GrLineColor(IsNewArrGrLine) = ArrColor1(CInt(172 * Rnd() + 1))
-                Loop While GrLineColor(IsNewArrGrLine).A = 0 Or GrLineColor(IsNewArrGrLine).ToArgb = BColor.ToArgb
+                    GrLineColor(k) = ArrColor1(CInt(172 * Rnd() + 1))
+                Loop While GrLineColor(k).A = 0 Or GrLineColor(k).ToArgb = BColor.ToArgb
             Next
         End If
         If GrPointColor Is Nothing Then
             ReDim GrPointColor(Y.GetLength(0) - 1)
-            For IsNewArrGrP = 0 To Y.GetLength(0) - 1
+            For k = 0 To Y.GetLength(0) - 1
                 ' Points default to their series' line colour, so GrLineColor must be filled
                 ' first.
-                GrPointColor(IsNewArrGrP) = GrLineColor(IsNewArrGrP)
+                GrPointColor(k) = GrLineColor(k)
             Next
         End If
         If GrLineOn Is Nothing Then
             ReDim GrLineOn(Y.GetLength(0) - 1)
-            ArrColor2 = ArrColor()
-            Randomize()
-            For IsNewArrGrLineOn = 0 To Y.GetLength(0) - 1
-                GrLineOn(IsNewArrGrLineOn) = True
+            For k = 0 To Y.GetLength(0) - 1
+                GrLineOn(k) = True
             Next
         End If
         If GrPointOn Is Nothing Then
             ReDim GrPointOn(Y.GetLength(0) - 1)
-            ArrColor3 = ArrColor()
-            Randomize()
-            For IsNewArrGrPointOn = 0 To Y.GetLength(0) - 1
-                GrPointOn(IsNewArrGrPointOn) = True
+            For k = 0 To Y.GetLength(0) - 1
+                GrPointOn(k) = True
             Next
         End If
         If GrClose Is Nothing Then
             ReDim GrClose(Y.GetLength(0) - 1)
-            For IsNewArrGrClose = 0 To Y.GetLength(0) - 1
-                GrClose(IsNewArrGrClose) = False
+            For k = 0 To Y.GetLength(0) - 1
+                GrClose(k) = False
             Next
         End If
         g = e.Graphics
@@ -1005,19 +1001,19 @@ Public Class GraphLineArr2
         InsetRight = WidthP * 0.05
         ' Only the height of this measure is used: one line of AxXFont, which sizes the bottom
         ' band for X labels.
-        StInXP = g.MeasureString(AxYMin, AxXFont)
+        StLabelX = g.MeasureString(AxYMin, AxXFont)
 
         If AxXLabelMajorOn Then
 
-            InsetBottom = StInXP.Height + AxXTiсkMajorLenght
+            InsetBottom = StLabelX.Height + AxXTiсkMajorLenght
         Else
             InsetBottom = HeightP * 0.05
         End If
-        StPrnt = g.MeasureString(GraphName, GrNameFont)
+        StGraphName = g.MeasureString(GraphName, GrNameFont)
         If GraphName <> "" Then
             ' The title row takes the measured title height plus one pixel; without a title the
             ' top margin is 5% of the height.
-            InsetTop = StPrnt.Height + 1
+            InsetTop = StGraphName.Height + 1
         Else
             InsetTop = HeightP * 0.05
         End If
@@ -1026,14 +1022,14 @@ Public Class GraphLineArr2
             ' Reversed axis: kx is negative and the offset puts AxXMin at 95% of the width, which
             ' equals WidthP - InsetRight, so AxXMax ends at InsetLeft.
             kx = -(WidthP - InsetLeft - InsetRight) / (AxXMax - AxXMin)
-            ChKv = AxXMin * kx - WidthP * 0.95
+            deltaX = AxXMin * kx - (WidthP - InsetRight)
         Else
             ' Maps data X to pixels as x = (X - AxXMin) * kx + InsetLeft, so AxXMin lands on the Y
             ' axis and AxXMax on WidthP - InsetRight. With WidthP 500, insets 40 and 25 and range
             ' 0 to 50: kx = 435 / 50 = 8.7, and X = 10 is drawn at 127. AxXMax must differ from
             ' AxXMin, or kx is not finite.
             kx = (WidthP - InsetLeft - InsetRight) / (AxXMax - AxXMin)
-            ChKv = AxXMin * kx - InsetLeft
+            deltaX = AxXMin * kx - InsetLeft
         End If
 
         If AxYScaleBack = True Then
@@ -1047,7 +1043,7 @@ Public Class GraphLineArr2
 
             ' Reversed: ky is negative, so AxYMin is drawn at InsetTop and larger values move
             ' down.
-            ChKv1 = -AxYMin * ky - InsetTop
+            deltaY = -AxYMin * ky - InsetTop
         Else
 
             If AxYScaleAsX = False Then
@@ -1061,7 +1057,7 @@ Public Class GraphLineArr2
             ' Screen y grows downward, so values are negated: y = (HeightP - InsetBottom) - (Y -
             ' AxYMin) * ky, which puts AxYMin on the X axis line. With a plot height of 300 and
             ' range 0 to 50, ky = 6, and Y = 20 is drawn 120 pixels above the axis.
-            ChKv1 = -AxYMin * ky - (HeightP - InsetBottom)
+            deltaY = -AxYMin * ky - (HeightP - InsetBottom)
         End If
 
 
@@ -1092,26 +1088,26 @@ Public Class GraphLineArr2
             HatchY = AxYMin + CsAsY * NStep
             ' No grid line at NStep 0, since that mark lies on the X axis line itself.
             If (NStep > 0 AndAlso AxYGridMajorOn = True) Then
-                g.DrawLine(New Pen(AxYGridColor, AxYGridWeight), InsetLeft, CSng(-HatchY * ky - ChKv1), _
-                    CSng(WidthP * 0.95), CSng(-HatchY * ky - ChKv1))
+                g.DrawLine(New Pen(AxYGridColor, AxYGridWeight), InsetLeft, CSng(-HatchY * ky - deltaY), _
+                    WidthP - InsetRight, CSng(-HatchY * ky - deltaY))
             End If
             If AxYTiсkMajorOn = True Then
 
                 If AxYTiсkPlace = TiсkYPlace.Left Then
                     g.DrawLine(New Pen(AxYTiсkMajorColor, AxYTiсkMajorWeight), _
-                            InsetLeft - AxYTiсkMajorLenght, CSng(-HatchY * ky - ChKv1), InsetLeft, CSng(-HatchY * ky - ChKv1))
+                            InsetLeft - AxYTiсkMajorLenght, CSng(-HatchY * ky - deltaY), InsetLeft, CSng(-HatchY * ky - deltaY))
                 End If
 
                 If AxYTiсkPlace = TiсkYPlace.Middle Then
                     g.DrawLine(New Pen(AxYTiсkMajorColor, AxYTiсkMajorWeight), _
-                            CSng(InsetLeft - AxYTiсkMajorLenght / 2), CSng(-HatchY * ky - ChKv1), CSng(InsetLeft + AxYTiсkMajorLenght / 2), CSng(-HatchY * ky - ChKv1))
+                            CSng(InsetLeft - AxYTiсkMajorLenght / 2), CSng(-HatchY * ky - deltaY), CSng(InsetLeft + AxYTiсkMajorLenght / 2), CSng(-HatchY * ky - deltaY))
 
                 End If
 
                 If AxYTiсkPlace = TiсkYPlace.Right Then
 
                     g.DrawLine(New Pen(AxYTiсkMajorColor, AxYTiсkMajorWeight), _
-                            InsetLeft + AxYTiсkMajorLenght, CSng(-HatchY * ky - ChKv1), InsetLeft, CSng(-HatchY * ky - ChKv1))
+                            InsetLeft + AxYTiсkMajorLenght, CSng(-HatchY * ky - deltaY), InsetLeft, CSng(-HatchY * ky - deltaY))
 
                 End If
             End If
@@ -1119,8 +1115,8 @@ Public Class GraphLineArr2
             If AxYLabelMajorOn = True Then
                 ' Vertically centred on the tick using the height of the max label; the Double is
                 ' turned into text by implicit conversion.
-                g.DrawString(HatchY, AxYFont, New SolidBrush(FontYColor), WidthP * 0, _
-                        -HatchY * ky - ChKv1 - stYMaxSt.Height / 2)
+                g.DrawString(HatchY, AxYFont, New SolidBrush(FontYColor), 0, _
+                        -HatchY * ky - deltaY - stYMaxSt.Height / 2)
 
             End If
             NStep = NStep + 1
@@ -1135,60 +1131,60 @@ Public Class GraphLineArr2
         While (tstX > 0 AndAlso HatchX + tstX <= AxXMax)
             HatchX = AxXMin + tstX * NStep
             If (NStep > 0 AndAlso AxXGridMajorOn = True) Then
-                g.DrawLine(New Pen(AxXGridColor, AxXGridWeight), CSng(HatchX * kx - ChKv), _
-                            HeightP - InsetBottom, CSng(HatchX * kx - ChKv), InsetTop)
+                g.DrawLine(New Pen(AxXGridColor, AxXGridWeight), CSng(HatchX * kx - deltaX), _
+                            HeightP - InsetBottom, CSng(HatchX * kx - deltaX), InsetTop)
             End If
             If AxXTiсkMajorOn Then
                 If AxXTiсkPlace = TiсkXPlace.Down Then
                     g.DrawLine(New Pen(AxXTiсkMajorColor, AxXTiсkMajorWeight), _
-                            CSng(HatchX * kx - ChKv), HeightP - InsetBottom + AxXTiсkMajorLenght, CSng(HatchX * kx - ChKv), _
+                            CSng(HatchX * kx - deltaX), HeightP - InsetBottom + AxXTiсkMajorLenght, CSng(HatchX * kx - deltaX), _
                             HeightP - InsetBottom)
                 End If
                 If AxXTiсkPlace = TiсkXPlace.Middle Then
                     g.DrawLine(New Pen(AxXTiсkMajorColor, AxXTiсkMajorWeight), _
-                            CSng(HatchX * kx - ChKv), CSng(HeightP - InsetBottom + AxXTiсkMajorLenght / 2), CSng(HatchX * kx - ChKv), _
+                            CSng(HatchX * kx - deltaX), CSng(HeightP - InsetBottom + AxXTiсkMajorLenght / 2), CSng(HatchX * kx - deltaX), _
                             CSng(HeightP - InsetBottom - AxXTiсkMajorLenght / 2))
 
                 End If
                 If AxXTiсkPlace = TiсkXPlace.Up Then
 
                     g.DrawLine(New Pen(AxXTiсkMajorColor, AxXTiсkMajorWeight), _
-                            CSng(HatchX * kx - ChKv), HeightP - InsetBottom - AxXTiсkMajorLenght, CSng(HatchX * kx - ChKv), _
+                            CSng(HatchX * kx - deltaX), HeightP - InsetBottom - AxXTiсkMajorLenght, CSng(HatchX * kx - deltaX), _
                             HeightP - InsetBottom)
                 End If
             End If
 
             StHatchX = g.MeasureString(HatchX, AxXFont)
             If AxXLabelMajorOn = True Then
-                ' Labels are centred on their tick and sit in the bottom band, StInXP.Height above
+                ' Labels are centred on their tick and sit in the bottom band, StLabelX.Height above
                 ' the lower edge.
-                g.DrawString(HatchX, AxXFont, New SolidBrush(FontXColor), HatchX * kx - ChKv - StHatchX.Width / 2, _
-                    HeightP - StInXP.Height)
+                g.DrawString(HatchX, AxXFont, New SolidBrush(FontXColor), HatchX * kx - deltaX - StHatchX.Width / 2, _
+                    HeightP - StLabelX.Height)
             End If
 
             NStep = NStep + 1
         End While
 
         For LoopCount = 0 To Y.GetLength(0) - 1
-            TxtPen = New Pen(GrLineColor(LoopCount), GrLineWeight(LoopCount))
+            GraphPen = New Pen(GrLineColor(LoopCount), GrLineWeight(LoopCount))
             ' LineType values equal DashStyle Solid, Dash, Dot, DashDot and DashDotDot one for
             ' one, so the enum converts straight into the pen style. Keep the two in step.
-            TxtPen.DashStyle = GrLineType(LoopCount)
+            GraphPen.DashStyle = GrLineType(LoopCount)
 
             If GrLineOn(LoopCount) = True Then
                 ' Draws the segments between neighbours, from point 0 to point n - 1. X(i) and
                 ' Y(i) must have the same length, and a series with one point draws no line.
                 For NStep = 0 To X(LoopCount).GetLength(0) - 2
-                    g.DrawLine(TxtPen, CSng(X(LoopCount)(NStep) * kx - ChKv), _
-                            CSng(-Y(LoopCount)(NStep) * ky - ChKv1), CSng(X(LoopCount)(NStep + 1) * kx - ChKv), _
-                            CSng(-Y(LoopCount)(NStep + 1) * ky - ChKv1))
+                    g.DrawLine(GraphPen, CSng(X(LoopCount)(NStep) * kx - deltaX), _
+                            CSng(-Y(LoopCount)(NStep) * ky - deltaY), CSng(X(LoopCount)(NStep + 1) * kx - deltaX), _
+                            CSng(-Y(LoopCount)(NStep + 1) * ky - deltaY))
                 Next
                 ' Joins the last point back to the first. This is done only while the series' line
                 ' is on.
                 If GrClose(LoopCount) = True Then
-                    g.DrawLine(TxtPen, CSng(X(LoopCount)(0) * kx - ChKv), _
-                            CSng(-Y(LoopCount)(0) * ky - ChKv1), CSng(X(LoopCount)(X(LoopCount).GetLength(0) - 1) * kx - ChKv), _
-                            CSng(-Y(LoopCount)(Y(LoopCount).GetLength(0) - 1) * ky - ChKv1))
+                    g.DrawLine(GraphPen, CSng(X(LoopCount)(0) * kx - deltaX), _
+                            CSng(-Y(LoopCount)(0) * ky - deltaY), CSng(X(LoopCount)(X(LoopCount).GetLength(0) - 1) * kx - deltaX), _
+                            CSng(-Y(LoopCount)(Y(LoopCount).GetLength(0) - 1) * ky - deltaY))
 
                 End If
             End If
@@ -1198,8 +1194,8 @@ Public Class GraphLineArr2
                 For NStep = 0 To X(LoopCount).GetLength(0) - 1
                     ' Centres a disc of diameter GrPointWeight on the point, hence the shift by
                     ' half the weight on both axes.
-                    g.FillEllipse(PointBrush, CSng(X(LoopCount)(NStep) * kx - ChKv) _
-                            - CSng(GrPointWeight(LoopCount) / 2), CSng(-Y(LoopCount)(NStep) * ky - ChKv1) - _
+                    g.FillEllipse(PointBrush, CSng(X(LoopCount)(NStep) * kx - deltaX) _
+                            - CSng(GrPointWeight(LoopCount) / 2), CSng(-Y(LoopCount)(NStep) * ky - deltaY) - _
                             CSng(GrPointWeight(LoopCount) / 2), GrPointWeight(LoopCount), GrPointWeight(LoopCount))
                 Next
                 PointBrush.Dispose()
@@ -1209,13 +1205,13 @@ Public Class GraphLineArr2
 
         If GraphName <> "" Then
             g.DrawString(GraphName, GrNameFont, New SolidBrush(GrNameColor), WidthP / 2 - _
-                    StPrnt.Width / 2, 0)
+                    StGraphName.Width / 2, 0)
         End If
 
         If AxXName <> "" Then
             LNameSize_X = g.MeasureString(AxXName, AxXNameFont)
             ' The X axis name sits at the right end of the plot, just above the X axis line.
-            g.DrawString(AxXName, AxXNameFont, New SolidBrush(AxXNameColor), WidthP * 0.95 - LNameSize_X.Width, _
+            g.DrawString(AxXName, AxXNameFont, New SolidBrush(AxXNameColor), WidthP - InsetRight - LNameSize_X.Width, _
             HeightP - InsetBottom - LNameSize_X.Height)
 
         End If
@@ -1232,7 +1228,7 @@ Public Class GraphLineArr2
         ' Shows the menu at the cursor; ContextMenuStrip.Show(Point) takes screen coordinates,
         ' which Cursor.Position gives.
         If e.Button = MouseButtons.Right And Not MenuOff Then
-            cm.Show(New Point(System.Windows.Forms.Cursor.Position.X, System.Windows.Forms.Cursor.Position.Y))
+            cm.Show(Cursor.Position)
         End If
 
     End Sub
