@@ -93,7 +93,7 @@ Public Property GraphLineColor() As Color()
     ''' Load runs on first show. The caller therefore sets the public fonts and the name colour
     ''' buttons' BackColor between New and ShowDialog, and the preview labels copy them here.
     ''' </summary>
-    Private Sub GraphSetting_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub GraphLainArrSet_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         lbGraphName.Font = GraphNameFont
         lbGraphName.ForeColor = btGraphNameColor.BackColor
@@ -133,7 +133,7 @@ Public Property GraphLineColor() As Color()
 
     End Sub
 
-    Private Sub vsbLineWeight_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxXLineWeight.Scroll
+    Private Sub vsbAxXLineWeight_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxXLineWeight.Scroll
         ' A value below the floor, or text that is not a number, shows the message and is reset
         ' to 1 without stepping. The down arrow stops at the floor. The other weight handlers
         ' follow the same pattern.
@@ -166,15 +166,15 @@ Public Property GraphLineColor() As Color()
     End Sub
 
     ''' <summary>
-    ''' The value 1 equals DialogResult.OK. Setting DialogResult on a modal form closes it, so the
-    ''' caller sees OK, Yes for apply, or No for cancel. Closing the form from its title bar returns
-    ''' Cancel. An enabled number box that holds no number keeps the dialog open instead.
+    ''' Setting DialogResult on a modal form closes it, so the caller sees OK, Yes for apply, or No
+    ''' for cancel. Closing the form from its title bar returns Cancel. An enabled number box that
+    ''' holds no number keeps the dialog open instead.
     ''' </summary>
     Private Sub btOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btOK.Click
         If Not GraphLineSet.NumbersEntered({tbAxXMin, tbAxXMax, tbAxXStep, tbAxYMin, tbAxYMax, tbAxYStep, tbAxXWeight,
                                             tbAxYWeight, tbAxXTickWeight, tbAxYTickWeight, tbAxXTickLenght, tbAxYTickLenght,
                                             tbAxXGridLineWeight, tbAxYGridLineWeight}) Then Exit Sub
-        Me.DialogResult = 1
+        Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 
     ''' <summary>
@@ -227,7 +227,7 @@ Public Property GraphLineColor() As Color()
 
     End Sub
 
-    Private Sub VScrollBar1_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxYLineWeight.Scroll
+    Private Sub vsbAxYLineWeight_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxYLineWeight.Scroll
         If Not IsNumeric(tbAxYWeight.Text) OrElse CInt(tbAxYWeight.Text) < 1 Then
             MessageBox.Show("Толщина линии не может быть меньше 1", "ВНИМАНИЕ", MessageBoxButtons.OK)
             tbAxYWeight.Text = "1"

@@ -122,7 +122,7 @@ Public Class GraphLineSet
     ''' Value is never read, and other scroll types such as thumb drags or page clicks change
     ''' nothing. Empty or non-numeric text in tbAxXWeight is reset like a value below the floor.
     ''' </summary>
-    Private Sub vsbLineWeight_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxXLineWeight.Scroll
+    Private Sub vsbAxXLineWeight_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxXLineWeight.Scroll
         'Проверяем вводимые значения
         If (Not IsNumeric(tbAxXWeight.Text) OrElse CInt(tbAxXWeight.Text) < 1) Then
             MessageBox.Show("Толщина линии не может быть меньше 1", "ВНИМАНИЕ", MessageBoxButtons.OK)
@@ -255,7 +255,7 @@ Public Class GraphLineSet
     ''' <summary>
     ''' Same stepping as the X axis handler, for tbAxYWeight, with a floor of 1.
     ''' </summary>
-    Private Sub VScrollBar1_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxYLineWeight.Scroll
+    Private Sub vsbAxYLineWeight_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles vsbAxYLineWeight.Scroll
         'Проверяем вводимые значения
         If (Not IsNumeric(tbAxYWeight.Text) OrElse CInt(tbAxYWeight.Text) < 1) Then
             MessageBox.Show("Толщина линии не может быть меньше 1", "ВНИМАНИЕ", MessageBoxButtons.OK)
