@@ -213,7 +213,6 @@ Public Class GraphLine
         GLS.tbAxYWeight.Text = AxisYWeight
         GLS.btAxYColor.BackColor = AxisYColor
         GLS.AxisYFont = AxisYFont
-        GLS.chkbAxYTextMajor.Checked = AutoTiсkYMajor
         GLS.btAxYFontColor.BackColor = FontYColor
 
         GLS.btBackColor.BackColor = BackColor

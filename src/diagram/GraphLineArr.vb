@@ -1101,7 +1101,6 @@ Public Class GraphLineArr
         fr1.tbAxYWeight.Text = AxYLineWeight
         fr1.btAxYColor.BackColor = AxYColor
         fr1.AxisYFont = AxYFont
-        fr1.chkbAxYTextMajor.Checked = AxYTiсkMajorOn
         fr1.btAxYFontColor.BackColor = FontYColor
         fr1.btBackColor.BackColor = BColor
 

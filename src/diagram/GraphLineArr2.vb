@@ -707,7 +707,6 @@ Public Class GraphLineArr2
         frm.tbAxYWeight.Text = AxYLineWeight
         frm.btAxYColor.BackColor = AxYColor
         frm.AxisYFont = AxYFont
-        frm.chkbAxYTextMajor.Checked = AxYTiсkMajorOn
         frm.btAxYFontColor.BackColor = FontYColor
 
         frm.btBackColor.BackColor = BColor
